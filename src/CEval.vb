@@ -1,0 +1,3 @@
+Public Class CEval
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class ComEv
+    Inherits System.Windows.Forms.Form
+End Class

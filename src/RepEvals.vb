@@ -1,0 +1,3 @@
+Public Class RepEvals
+    Inherits System.Windows.Forms.Form
+End Class

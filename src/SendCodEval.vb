@@ -1,0 +1,3 @@
+Public Class SendCodEval
+    Inherits System.Windows.Forms.Form
+End Class

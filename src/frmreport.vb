@@ -1,0 +1,3 @@
+Public Class frmreport
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,40 @@
+-- Catalogos de prueba: un tipo de institucion, una DISA con su red y microred, dos
+-- establecimientos de tipo I-1, las tres fases, dos categorias, dos macroprocesos, tres
+-- estandares y cinco criterios.
+INSERT INTO anno_periodo VALUES (2026, 1);
+INSERT INTO anno_periodo VALUES (2026, 2);
+INSERT INTO Categoria VALUES ('C1', 'Gestion', 1);
+INSERT INTO Categoria VALUES ('C2', 'Atencion', 2);
+INSERT INTO Macroproceso VALUES ('M1', 'Direccionamiento', 1);
+INSERT INTO Macroproceso VALUES ('M2', 'Atencion Ambulatoria', 2);
+INSERT INTO Estandar VALUES ('M1-1', 'Planeamiento', 'M1');
+INSERT INTO Estandar VALUES ('M1-2', 'Organizacion', 'M1');
+INSERT INTO Estandar VALUES ('M2-1', 'Consulta', 'M2');
+INSERT INTO Tipo_Criterio VALUES ('E', 'Estructura');
+INSERT INTO Tipo_Criterio VALUES ('P', 'Proceso');
+INSERT INTO Tipo_Criterio VALUES ('R', 'Resultado');
+INSERT INTO Criterio VALUES ('M1-1-1', 'Tiene plan operativo', 'Plan aprobado', 'M1-1', 'C1', 'E');
+INSERT INTO Criterio VALUES ('M1-1-2', 'Evalua el plan', 'Informe', 'M1-1', 'C1', 'P');
+INSERT INTO Criterio VALUES ('M1-2-1', 'Tiene organigrama', 'Documento', 'M1-2', 'C1', 'E');
+INSERT INTO Criterio VALUES ('M2-1-1', 'Atiende a tiempo', 'Registro', 'M2-1', 'C2', 'P');
+INSERT INTO Criterio VALUES ('M2-1-2', 'Pacientes satisfechos', 'Encuesta', 'M2-1', 'C2', 'R');
+INSERT INTO Departamento VALUES ('15', 'Lima');
+INSERT INTO Provincia VALUES ('1501', 'Lima', '15');
+INSERT INTO Distrito VALUES ('150101', 'Cercado', '1501');
+INSERT INTO Tipo_Institucion VALUES (1, 'MINSA');
+INSERT INTO Disas VALUES ('D01', 'Lima Centro');
+INSERT INTO Red VALUES ('R01', 'Red Lima', 'D01');
+INSERT INTO MicroRed VALUES ('MR01', 'MicroRed Cercado', 'R01');
+INSERT INTO Fase VALUES ('AUT', 'Autoevaluacion');
+INSERT INTO Fase VALUES ('EPA', 'Evaluacion de Pares');
+INSERT INTO Fase VALUES ('EXT', 'Evaluacion Externa');
+INSERT INTO Establecimiento VALUES ('1001', 'Centro de Salud Uno', 'D01', '1', 'MR01', '150101');
+INSERT INTO Establecimiento VALUES ('1002', 'Centro de Salud Dos', 'D01', '1', 'MR01', '150101');
+INSERT INTO Establecimiento_Tipo VALUES ('I-1', 'Puesto de Salud');
+INSERT INTO Criterio_Tipo_Estabablecimiento VALUES ('I-1', 'M1-1-1');
+INSERT INTO Criterio_Tipo_Estabablecimiento VALUES ('I-1', 'M1-1-2');
+INSERT INTO Criterio_Tipo_Estabablecimiento VALUES ('I-1', 'M1-2-1');
+INSERT INTO Criterio_Tipo_Estabablecimiento VALUES ('I-1', 'M2-1-1');
+INSERT INTO Criterio_Tipo_Estabablecimiento VALUES ('I-1', 'M2-1-2');
+INSERT INTO Estado_Eval VALUES ('Generada');
+INSERT INTO Estado_Eval VALUES ('Finalizada');
