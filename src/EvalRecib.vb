@@ -200,7 +200,8 @@ Public Class EvalRecib
                     Call AlmacTab()
                     GB.Visible = True
                     ' Checking this raises rbNuevo_CheckedChanged, which binds the grid. The event
-                    ' fires only when the value actually changes.
+                    ' fires only when the value changes, so a second file clears it first.
+                    rbNuevo.Checked = False
                     rbNuevo.Checked = True
                 Else
                     MessageBox.Show("No Existe Ninguna Evaluaciòn Para Recepcionar en el archivo", "Recepcion de Resultados de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Information)
