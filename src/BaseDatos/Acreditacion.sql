@@ -30,20 +30,20 @@ CREATE TABLE Evaluacion_Criterio (Cod_Estable TEXT, Des_Est TEXT, Tipo_Est TEXT,
   Id_Tipo_Inst INTEGER, Institucion TEXT, Id_Disa TEXT, Des_Disa TEXT, Id_Red TEXT, Des_Red TEXT, Id_Mred TEXT, Des_Mred TEXT,
   Id_Dpto TEXT, Nom_Dpto TEXT, Id_Prov TEXT, Nom_Prov TEXT, Id_Dist TEXT, Nom_Dist TEXT,
   Cod_Criterio TEXT, Criterio TEXT, Leyenda TEXT, Cod_Categoria TEXT, Categoria TEXT, Cod_Macroproceso TEXT, Macroproceso TEXT,
-  Cod_Estandar TEXT, Estandar TEXT, Estado TEXT, Respuesta REAL);
+  Cod_Estandar TEXT, Estandar TEXT, Estado TEXT, Respuesta DOUBLE);
 
 -- Evaluaciones finalizadas y sus resultados.
 CREATE TABLE Rpta_Evaluacion_Criterio (datesave TEXT, FechaInic TEXT, FechaFin TEXT, Cod_Estable TEXT, Des_Est TEXT, Tipo_Est TEXT,
   Des_TEst TEXT, Id_fase TEXT, Fase TEXT, Ano INTEGER, Periodo INTEGER, Director TEXT, Elaboro TEXT, Estado TEXT, Enviado TEXT, Recibido TEXT,
-  Cod_Criterio TEXT, Criterio TEXT, Leyenda TEXT, Respuesta REAL, Cod_Categoria TEXT, Categoria TEXT, Cod_Macroproceso TEXT, Macroproceso TEXT,
+  Cod_Criterio TEXT, Criterio TEXT, Leyenda TEXT, Respuesta DOUBLE, Cod_Categoria TEXT, Categoria TEXT, Cod_Macroproceso TEXT, Macroproceso TEXT,
   Cod_Estandar TEXT, Estandar TEXT, Id_Tipo_Inst INTEGER, Institucion TEXT, Id_Disa TEXT, Des_Disa TEXT, Id_Red TEXT, Des_Red TEXT,
   Id_MRed TEXT, Des_MRed TEXT, Id_Dpto TEXT, Nom_Dpto TEXT, Id_Prov TEXT, Nom_Prov TEXT, Id_Dist TEXT, Nom_Dist TEXT);
 CREATE TABLE Rpta_Evaluacion_Categoria (Cod_Estable TEXT, Tipo_Est TEXT, Id_Fase TEXT, Ano INTEGER, Periodo INTEGER,
-  Cod_Categoria TEXT, Categoria TEXT, Resultado REAL, Porcentaje REAL, Maximo REAL);
+  Cod_Categoria TEXT, Categoria TEXT, Resultado DOUBLE, Porcentaje DOUBLE, Maximo DOUBLE);
 CREATE TABLE Rpta_Evaluacion_Macroproceso (Cod_Estable TEXT, Tipo_Est TEXT, Id_Fase TEXT, Ano INTEGER, Periodo INTEGER,
-  Cod_Macroproceso TEXT, Macroproceso TEXT, Resultado REAL, Porcentaje REAL);
+  Cod_Macroproceso TEXT, Macroproceso TEXT, Resultado DOUBLE, Porcentaje DOUBLE);
 CREATE TABLE Rpta_Evaluacion_Estandar (Cod_Estable TEXT, Tipo_Est TEXT, Id_Fase TEXT, Ano INTEGER, Periodo INTEGER,
-  Cod_Estandar TEXT, Estandar TEXT, Resultado REAL, Porcentaje REAL);
+  Cod_Estandar TEXT, Estandar TEXT, Resultado DOUBLE, Porcentaje DOUBLE);
 
 -- Consultas guardadas.
 CREATE VIEW Formato_Final AS
