@@ -85,7 +85,7 @@ Partial Class MnteUsuarios
         Me.dt1.SelectionBackColor = System.Drawing.Color.CadetBlue
         Me.dt1.SelectionForeColor = System.Drawing.Color.WhiteSmoke
         Me.dt1.Size = New System.Drawing.Size(720, 264)
-        Me.dt1.TabIndex = 6
+        Me.dt1.TabIndex = 51
         '
         'Button2
         '
