@@ -1,3 +1,28 @@
+''' <summary>
+''' Modificar Evaluacion Finalizada: la pantalla de Form2 sobre las evaluaciones 'Finalizada' de
+''' Rpta_Evaluacion_Criterio. Guardar cambia sus respuestas y la deja 'Finalizada'.
+''' </summary>
 Public Class CEval
-    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        'El Diseñador de Windows Forms requiere esta llamada.
+        InitializeComponent()
+
+        Tabla = "Rpta_Evaluacion_Criterio"
+        Origen = "Rpta_Evaluacion_Criterio where Estado='Finalizada'"
+    End Sub
+
+    Protected Overrides Sub Devolver(ByVal p As frmPrincipal)
+        p.mnu_Mod_Eval.Enabled = True
+        p.TbMain.Buttons(3).Enabled = True
+    End Sub
+
+    ' Una evaluacion finalizada sigue asi, con la Respuesta de todos sus criterios.
+    Protected Overrides Function EstadoGuardar(ByVal faltan As Integer) As String
+        If faltan > 0 Then Return ""
+        Return "Finalizada"
+    End Function
+
 End Class

@@ -503,8 +503,8 @@ Partial Public Class InEval
 
         If Msg = "Yes" Then
             MsgBox("Evaluación Generada, Para Digitar la evaluación use el menu Evaluaciones->Digitar Evaluaciones")
-            Me.Show()
         End If
+        Me.Show()
         f = Nothing
     End Sub
 

@@ -16,6 +16,7 @@ Public Module Prueba
     ''' <summary>Answers for the next dialogs: a DialogResult for a message box, a path for a file or folder dialog.</summary>
     Public Respuestas As New Queue(Of Object)
     Private WithEvents reloj As System.Windows.Forms.Timer
+    Private relojHilo As Thread
 
     ''' <summary>The catalogs of Datos.sql: one institution type, two facilities, five criteria.</summary>
     Public Function Catalogos() As String
@@ -34,9 +35,11 @@ Public Module Prueba
         inicio.Dispose()
         Mensajes.Clear()
         Respuestas.Clear()
-        If reloj Is Nothing Then
+        ' A WinForms timer ticks on the thread that made it: xunit may run a test class on another.
+        If reloj Is Nothing OrElse relojHilo IsNot Thread.CurrentThread Then
             reloj = New System.Windows.Forms.Timer With {.Interval = 50}
             reloj.Start()
+            relojHilo = Thread.CurrentThread
         End If
         Return Carpeta
     End Function
