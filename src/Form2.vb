@@ -94,6 +94,8 @@ Public Class Form2
 
     Private Sub cbeval_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbeval.SelectionChangeCommitted
         Try
+            ' Mono's DataGrid fails when the focus leaves it holding no data: the focus leaves first.
+            If dgcrit.Contains(Me.ActiveControl) Then Me.ActiveControl = cbeval
             dgcrit.DataSource = Nothing
             btnGuardar.Enabled = False
             btnFinalizar.Enabled = False

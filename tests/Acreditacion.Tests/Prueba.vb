@@ -40,6 +40,9 @@ Public Module Prueba
             hiloReloj = Thread.CurrentThread
             reloj = New System.Windows.Forms.Timer With {.Interval = 50}
             reloj.Start()
+            ' An exception that escapes a screen's handlers would end the program's message loop:
+            ' it is kept among the messages, where the tests see it.
+            AddHandler Application.ThreadException, Sub(o, ev) Mensajes.Add("Excepcion: " & ev.Exception.ToString())
         End If
         Return Carpeta
     End Function
