@@ -36,8 +36,10 @@ Public Module Prueba
         Respuestas.Clear()
         If reloj Is Nothing Then
             reloj = New System.Windows.Forms.Timer With {.Interval = 50}
-            reloj.Start()
         End If
+        ' The timer ticks on the thread that starts it, and xunit runs each test class on a thread of its own.
+        reloj.Stop()
+        reloj.Start()
         Return Carpeta
     End Function
 
