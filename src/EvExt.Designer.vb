@@ -249,7 +249,6 @@ Partial Class EvExt
         Me.gbpares.TabIndex = 83
         Me.gbpares.TabStop = False
         Me.gbpares.Text = "Seleccione los Establecimientos Para la Evaluacion Pares"
-        Me.gbpares.Visible = False
         '
         'cbestab2
         '
@@ -261,7 +260,6 @@ Partial Class EvExt
         Me.cbestab2.Size = New System.Drawing.Size(355, 24)
         Me.cbestab2.TabIndex = 45
         Me.cbestab2.ValueMember = "Codigo"
-        Me.cbestab2.Visible = False
         '
         'Label6
         '
@@ -272,7 +270,6 @@ Partial Class EvExt
         Me.Label6.Size = New System.Drawing.Size(192, 27)
         Me.Label6.TabIndex = 46
         Me.Label6.Text = "Establecimiento de Salud N° 2"
-        Me.Label6.Visible = False
         '
         'cbestab1
         '
@@ -284,7 +281,6 @@ Partial Class EvExt
         Me.cbestab1.Size = New System.Drawing.Size(336, 24)
         Me.cbestab1.TabIndex = 43
         Me.cbestab1.ValueMember = "Codigo"
-        Me.cbestab1.Visible = False
         '
         'Label5
         '
@@ -295,7 +291,6 @@ Partial Class EvExt
         Me.Label5.Size = New System.Drawing.Size(201, 27)
         Me.Label5.TabIndex = 44
         Me.Label5.Text = "Establecimiento de Salud N° 1"
-        Me.Label5.Visible = False
         '
         'Label8
         '
@@ -381,7 +376,6 @@ Partial Class EvExt
         Me.pnlpar.Name = "pnlpar"
         Me.pnlpar.Size = New System.Drawing.Size(749, 93)
         Me.pnlpar.TabIndex = 107
-        Me.pnlpar.Visible = False
         '
         'EvExt
         '
