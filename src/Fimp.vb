@@ -286,9 +286,9 @@ Public Class Fimp
             ' cleared and its formatting is kept for the copies made below.
             oSheet.Range("B10:H10").ClearContents()
             ' Removes the leftover rows below the template row, which may still hold data copied
-            ' from the previous sheet. The last row is the total number of criteria loaded in the
-            ' grid, e.g. B11:H120 for 120 criteria.
-            oSheet.Range("B11:H" & dtd.Rows.Count).Delete()
+            ' from the previous sheet. The last row is 10 plus the total number of criteria loaded in
+            ' the grid, e.g. B11:H130 for 120 criteria.
+            oSheet.Range("B11:H" & dtd.Rows.Count + 10).Delete()
 
             Sql = "SELECT  Cod_Estandar, Estandar FROM Formato_Final Where Id_tEst='" & SqlTexto(Me.cbtipo.SelectedValue) & "' And Cod_Macroproceso='" & SqlTexto(row("Cod_Macroproceso")) & "'"
             Sql &= " group by cod_estandar,estandar order by cod_estandar,val(mid(Cod_Estandar,InStr(1,Cod_Estandar,'-')+1)) asc"

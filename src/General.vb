@@ -275,7 +275,7 @@ Module General
         End Try
     End Sub
 
-    Private Function DumpData(ByVal dt As System.Data.DataTable, _
+    Public Function DumpData(ByVal dt As System.Data.DataTable, _
                         ByVal oCells As Excel.Range, _
                         ByVal i As String) As String
         Dim iColCount As Integer

@@ -16,6 +16,8 @@ Public Module Prueba
     ''' <summary>Answers for the next dialogs: a DialogResult for a message box, a path for a file or folder dialog.</summary>
     Public Respuestas As New Queue(Of Object)
     Private WithEvents reloj As System.Windows.Forms.Timer
+    ' xunit may run each test class on a thread of its own; a timer ticks only on the thread that made it.
+    Private hiloReloj As Integer
 
     ''' <summary>The catalogs of Datos.sql: one institution type, two facilities, five criteria.</summary>
     Public Function Catalogos() As String
@@ -34,7 +36,8 @@ Public Module Prueba
         inicio.Dispose()
         Mensajes.Clear()
         Respuestas.Clear()
-        If reloj Is Nothing Then
+        If reloj Is Nothing OrElse hiloReloj <> Thread.CurrentThread.ManagedThreadId Then
+            hiloReloj = Thread.CurrentThread.ManagedThreadId
             reloj = New System.Windows.Forms.Timer With {.Interval = 50}
             reloj.Start()
         End If
