@@ -61,15 +61,10 @@ Namespace KnowDotNet.KDNGrid
 
     ''' <summary>A text column whose long texts wrap within the row's height.</summary>
     Public Class CGridMultiLineTextBoxStyle
-        Inherits DataGridTextBoxColumn
+        Inherits CGridTextBoxStyle
 
         Public Sub New(ByVal mapping As String, ByVal width As Integer, ByVal alignment As HorizontalAlignment, ByVal readOnly_ As Boolean, ByVal header As String, ByVal nullText As String)
-            Me.MappingName = mapping
-            Me.Width = width
-            Me.Alignment = alignment
-            Me.ReadOnly = readOnly_
-            Me.HeaderText = header
-            Me.NullText = nullText
+            MyBase.New(mapping, width, alignment, readOnly_, header, nullText, "")
             Me.TextBox.Multiline = True
             Me.TextBox.WordWrap = True
         End Sub

@@ -128,16 +128,6 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        Public Function ExecuteScalar() As Object
-            Try
-                Using cmd As SqliteCommand = Crear()
-                    Return cmd.ExecuteScalar()
-                End Using
-            Catch ex As SqliteException
-                Throw New OleDbException(ex.Message, ex)
-            End Try
-        End Function
-
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
