@@ -48,25 +48,11 @@ Public Class ComEv
         End Try
     End Sub
 
-    'Consulta de las evaluaciones generadas, con los valores elegidos como parametros
-    Private Function ConsultaEval(ByVal Sql As String, ByVal ParamArray valores() As Object) As DataTable
-        General.Conexion()
-        Dim cmd As New OleDb.OleDbCommand(Sql, General.dbcon)
-        For Each valor As Object In valores
-            cmd.Parameters.AddWithValue("?", valor)
-        Next
-        Dim dt As New DataTable
-        Dim dta As New OleDb.OleDbDataAdapter(cmd)
-        dta.Fill(dt)
-        General.dbcon.Close()
-        Return dt
-    End Function
-
 #Region "LLenar los combos en Cascada"
     Private Sub cbTipo_Inst_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipo_Inst.SelectedIndexChanged
         Try
             Sql = "Select Distinct id_Fase as Codigo,Fase as Descripcion from Rpta_Evaluaciones_Generadas Where Id_Tipo_Inst=?"
-            Call General.LLenarCombos(cbfase, ConsultaEval(Sql, cbTipo_Inst.SelectedValue))
+            Call General.LLenarCombos(cbfase, General.Consulta(Sql, cbTipo_Inst.SelectedValue))
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -74,7 +60,7 @@ Public Class ComEv
     Private Sub cbfase_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbfase.SelectedIndexChanged
         Try
             Sql = "Select Distinct Tipo_Est as Codigo,Des_TEst as Descripcion from Rpta_Evaluaciones_Generadas Where Id_Tipo_Inst=? and id_fase=?"
-            Call General.LLenarCombos(cbtipo, ConsultaEval(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue))
+            Call General.LLenarCombos(cbtipo, General.Consulta(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue))
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -82,7 +68,7 @@ Public Class ComEv
     Private Sub cbtipo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbtipo.SelectedIndexChanged
         Try
             Sql = "Select Distinct Ano as Codigo,Ano as Descripcion from Rpta_Evaluaciones_Generadas Where Id_Tipo_Inst=? and id_fase=? and Tipo_Est=?"
-            Call General.LLenarCombos(cbano, ConsultaEval(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue))
+            Call General.LLenarCombos(cbano, General.Consulta(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue))
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -90,7 +76,7 @@ Public Class ComEv
     Private Sub cbano_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbano.SelectedIndexChanged
         Try
             Sql = "Select Distinct Periodo as Codigo,Periodo as Descripcion from Rpta_Evaluaciones_Generadas Where Id_Tipo_Inst=? and id_fase=? and Tipo_Est=? and Ano=?"
-            Call General.LLenarCombos(cbperi, ConsultaEval(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue))
+            Call General.LLenarCombos(cbperi, General.Consulta(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue))
             btnGenerar.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -103,7 +89,7 @@ Public Class ComEv
             Sql = "SELECT Distinct E.Cod_Estable as Codigo, E.Des_Est as Establecimiento, R.Resultado, R.Porcentaje FROM Rpta_Evaluaciones_Generadas AS E INNER JOIN ResultadosGenerales AS R" & _
                   " ON (R.Cod_Estable=E.Cod_Estable and R.Tipo_Est=E.Tipo_Est and R.id_fase=E.id_Fase and R.Ano=E.Ano and R.Periodo=E.Periodo)" & _
                   " Where E.Id_Tipo_Inst=? and E.id_fase=? and E.Tipo_Est=? and E.Ano=? and E.Periodo=? order by R.Porcentaje desc"
-            dat = ConsultaEval(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue, cbperi.SelectedValue)
+            dat = General.Consulta(Sql, cbTipo_Inst.SelectedValue, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue, cbperi.SelectedValue)
 
             If dat.Rows.Count > 0 Then
                 dgrepor.DataSource = dat
@@ -133,7 +119,7 @@ Public Class ComEv
 
             Dim DtExp As DataTable = dat.Copy()
             Sql = "Select Cod_Estable, Categoria, Porcentaje from Rpta_Evaluacion_Categoria Where Id_Fase=? and Tipo_Est=? and Ano=? and Periodo=? order by Cod_Categoria"
-            For Each rowc As DataRow In ConsultaEval(Sql, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue, cbperi.SelectedValue).Rows
+            For Each rowc As DataRow In General.Consulta(Sql, cbfase.SelectedValue, cbtipo.SelectedValue, cbano.SelectedValue, cbperi.SelectedValue).Rows
                 Dim cat As String = rowc("Categoria")
                 If Not DtExp.Columns.Contains(cat) Then DtExp.Columns.Add(cat, GetType(Double))
                 For Each row As DataRow In DtExp.Rows

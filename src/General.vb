@@ -166,6 +166,22 @@ Module General
         End Try
     End Function
 
+    ''' <summary>
+    ''' Consulta whose values go as parameters, in the order of its ? marks.
+    ''' </summary>
+    Public Function Consulta(ByVal Sql As String, ByVal ParamArray valores() As Object) As DataTable
+        Conexion()
+        Dim cmd As New OleDb.OleDbCommand(Sql, dbcon)
+        For Each valor As Object In valores
+            cmd.Parameters.AddWithValue("?", valor)
+        Next
+        Dim dt As New DataTable
+        Dim dta As New OleDb.OleDbDataAdapter(cmd)
+        dta.Fill(dt)
+        dbcon.Close()
+        Return dt
+    End Function
+
     Public Sub Activar_Desactivar(ByVal Valor As Boolean, ByVal ParamArray cmb() As ComboBox) 'FUNCION PARA HABILITAR O DESABILITAR UN COMBO
         If cmb.Length > 0 Then
             For Each combo As ComboBox In cmb

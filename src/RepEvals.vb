@@ -42,15 +42,7 @@ Public Class RepEvals
             ' Las evaluaciones en digitacion y las finalizadas, una fila por evaluacion y Estado.
             Dim Campos As String = "Select Cod_Estable, Des_Est, Tipo_Est, Fase, Ano, Periodo, FechaInic, FechaFin, Director, Estado from "
             Sql = Campos & "Evaluacion_Criterio where Id_Tipo_Inst=? union " & Campos & "Rpta_Evaluacion_Criterio where Id_Tipo_Inst=?"
-            General.Conexion()
-            Dim cmd As New OleDb.OleDbCommand(Sql, General.dbcon)
-            cmd.Parameters.AddWithValue("@Id_Tipo_Inst", cbTipo_Inst.SelectedValue)
-            cmd.Parameters.AddWithValue("@Id_Tipo_Inst", cbTipo_Inst.SelectedValue)
-            Dim dt As New DataTable
-            Dim dta As New OleDb.OleDbDataAdapter(cmd)
-            dta.Fill(dt)
-            General.dbcon.Close()
-            dgrepor.DataSource = dt
+            dgrepor.DataSource = General.Consulta(Sql, cbTipo_Inst.SelectedValue, cbTipo_Inst.SelectedValue)
             FormatearGrid()
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Listado de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
