@@ -103,7 +103,7 @@ Namespace Global.System.Data.OleDb
             conexion = connection
         End Sub
 
-        Friend Function Crear() As SqliteCommand
+        Private Function Crear() As SqliteCommand
             ' A connection with a pending transaction runs only commands that carry it.
             If conexion.Transaccion IsNot Nothing AndAlso Transaction IsNot conexion.Transaccion Then
                 Throw New InvalidOperationException("El comando no tiene la transaccion pendiente de la conexion.")
@@ -118,14 +118,19 @@ Namespace Global.System.Data.OleDb
             Return cmd
         End Function
 
-        Public Function ExecuteNonQuery() As Integer
+        ' Runs paso on the SQLite command; a database error reaches the caller as an OleDbException.
+        Friend Function Ejecutar(Of T)(ByVal paso As Func(Of SqliteCommand, T)) As T
             Try
                 Using cmd As SqliteCommand = Crear()
-                    Return cmd.ExecuteNonQuery()
+                    Return paso(cmd)
                 End Using
             Catch ex As SqliteException
                 Throw New OleDbException(ex.Message, ex)
             End Try
+        End Function
+
+        Public Function ExecuteNonQuery() As Integer
+            Return Ejecutar(Function(cmd) cmd.ExecuteNonQuery())
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -146,23 +151,11 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Try
-                Using cmd As SqliteCommand = comando.Crear()
-                    Return New SqliteDataAdapter(cmd).Fill(dataSet)
-                End Using
-            Catch ex As SqliteException
-                Throw New OleDbException(ex.Message, ex)
-            End Try
+            Return comando.Ejecutar(Function(cmd) New SqliteDataAdapter(cmd).Fill(dataSet))
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Try
-                Using cmd As SqliteCommand = comando.Crear()
-                    Return New SqliteDataAdapter(cmd).Fill(dataTable)
-                End Using
-            Catch ex As SqliteException
-                Throw New OleDbException(ex.Message, ex)
-            End Try
+            Return comando.Ejecutar(Function(cmd) New SqliteDataAdapter(cmd).Fill(dataTable))
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
