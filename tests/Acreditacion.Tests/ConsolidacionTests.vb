@@ -44,8 +44,7 @@ INSERT INTO Rpta_Evaluacion_Estandar SELECT Cod_Estable, Tipo_Est, Id_fase, Ano,
         p.Mnu_Con_En.PerformClick()
         Dim f As EvalSend = Hijo(Of EvalSend)(p)
         ' "No Enviados" chosen as a user does: the choice committed enables Generar.
-        f.cbfiltro.SelectedIndex = 1
-        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.cbfiltro, {EventArgs.Empty})
+        Elegir(f.cbfiltro, 1)
         f.btnGenerar.PerformClick()
         f.rbTodos.Checked = True
         Respuestas.Enqueue(Carpeta)

@@ -90,6 +90,12 @@ Public Module Prueba
         Return Nothing
     End Function
 
+    ''' <summary>An item picked in a combo by the user, who commits the choice.</summary>
+    Public Sub Elegir(ByVal combo As ComboBox, ByVal indice As Integer)
+        combo.SelectedIndex = indice
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, New Object() {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Text of all the message boxes shown so far, one after the other.</summary>
     Public Function TodosLosMensajes() As String
         Return String.Join(vbLf, Mensajes)

@@ -12,12 +12,6 @@ Public Class UsuariosTests
         Application.DoEvents()
     End Sub
 
-    ' An item picked in a combo by the user, who commits the choice.
-    Private Sub Elegir(ByVal combo As ComboBox, ByVal indice As Integer)
-        combo.SelectedIndex = indice
-        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, New Object() {EventArgs.Empty})
-    End Sub
-
     ' Herramientas > Mantenimiento Tablas > Usuarios: Generar lists the users, Actualizar adds a
     ' new one who can then sign in, and a click on its row followed by Eliminar deletes it.
     <Fact>
