@@ -109,7 +109,7 @@ Partial Class ComEv
         Me.dgrepor.SelectionBackColor = System.Drawing.Color.CadetBlue
         Me.dgrepor.SelectionForeColor = System.Drawing.Color.WhiteSmoke
         Me.dgrepor.Size = New System.Drawing.Size(861, 333)
-        Me.dgrepor.TabIndex = 7
+        Me.dgrepor.TabIndex = 15
         '
         'btnGenerar
         '

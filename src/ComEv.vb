@@ -130,7 +130,7 @@ Public Class ComEv
             Dim ruta As String = cfgGetValue("configuration/appSettings", _
                             "rutafimpresion", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\Acreditacion\Resultados  Acreditacion\Impresion\")
             If Not Directory.Exists(ruta) Then Directory.CreateDirectory(ruta)
-            ruta &= "Comparacion " & cbtipo.SelectedValue & " " & cbfase.SelectedValue & " " & cbano.SelectedValue & "-" & cbperi.SelectedValue & ".xls"
+            ruta &= "Comparacion " & cbTipo_Inst.SelectedValue & " " & cbtipo.SelectedValue & " " & cbfase.SelectedValue & " " & cbano.SelectedValue & "-" & cbperi.SelectedValue & ".xls"
             File.Delete(ruta)
 
             Dim oApp As New Excel.Application

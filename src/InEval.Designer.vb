@@ -158,7 +158,7 @@ Partial Public Class InEval
         Me.dtpff.CalendarMonthBackground = System.Drawing.Color.White
         Me.dtpff.CalendarTitleBackColor = System.Drawing.Color.SteelBlue
         Me.dtpff.CalendarTitleForeColor = System.Drawing.Color.White
-        Me.dtpff.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpff.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dtpff.Location = New System.Drawing.Point(566, 231)
         Me.dtpff.Name = "dtpff"
         Me.dtpff.Size = New System.Drawing.Size(144, 23)
@@ -180,7 +180,7 @@ Partial Public Class InEval
         Me.dtpfi.CalendarMonthBackground = System.Drawing.Color.White
         Me.dtpfi.CalendarTitleBackColor = System.Drawing.Color.SteelBlue
         Me.dtpfi.CalendarTitleForeColor = System.Drawing.Color.White
-        Me.dtpfi.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpfi.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dtpfi.Location = New System.Drawing.Point(307, 231)
         Me.dtpfi.Name = "dtpfi"
         Me.dtpfi.Size = New System.Drawing.Size(144, 23)
@@ -203,7 +203,7 @@ Partial Public Class InEval
         Me.dtpic.CalendarTitleBackColor = System.Drawing.Color.SteelBlue
         Me.dtpic.CalendarTitleForeColor = System.Drawing.Color.White
         Me.dtpic.Enabled = False
-        Me.dtpic.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpic.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dtpic.Location = New System.Drawing.Point(16, 231)
         Me.dtpic.Name = "dtpic"
         Me.dtpic.Size = New System.Drawing.Size(144, 23)

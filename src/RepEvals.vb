@@ -62,7 +62,7 @@ Public Class RepEvals
         ts.BackColor = Color.White
         ts.PreferredRowHeight = 30
 
-        Dim txtdes_est As New CGridTextBoxStyle("Des_Est", 160, HorizontalAlignment.Left, True, "Establecimiento", String.Empty, "")
+        Dim txtdes_est As New CGridTextBoxStyle("Des_Est", 150, HorizontalAlignment.Left, True, "Establecimiento", String.Empty, "")
         txtdes_est.TextBox.HideSelection = True
         CGrid.AddColumn(ts, txtdes_est)
 
@@ -90,7 +90,7 @@ Public Class RepEvals
         txtfechfin.TextBox.HideSelection = True
         CGrid.AddColumn(ts, txtfechfin)
 
-        Dim txtEvLider As New CGridTextBoxStyle("Director", 150, HorizontalAlignment.Left, True, "Evaluador Lider", String.Empty, "")
+        Dim txtEvLider As New CGridTextBoxStyle("Director", 120, HorizontalAlignment.Left, True, "Evaluador Lider", String.Empty, "")
         txtEvLider.TextBox.HideSelection = True
         CGrid.AddColumn(ts, txtEvLider)
 

@@ -55,6 +55,10 @@ Public Class EvaluacionTests
         Dim f As RepEvals = Hijo(Of RepEvals)(p)
         Dim dt As DataTable = CType(f.dgrepor.DataSource, DataTable)
         Dim texto As String = String.Join("|", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Des_Est") & " " & r("Fase") & " " & r("Ano") & "-" & r("Periodo") & " " & r("Director") & " " & r("Estado")))
+        ' Every column shows whole: a click on any cell of a row makes it current without scrolling.
+        For col As Integer = 0 To 8
+            f.dgrepor.CurrentCell = New DataGridCell(0, col)
+        Next
         f.Close()
         Assert.True(p.MenuItem8.Enabled)
         Return texto

@@ -62,7 +62,7 @@ Public Class ExcelTests
 
             f.btnexportar.PerformClick()
             Assert.StartsWith("Ya se realizó la Exportación", Assert.Single(Mensajes))
-            Dim c As Dictionary(Of String, String) = Libro(Path.Combine(Carpeta, "Impresion", "Comparacion I-1 AUT 2026-1.xls"), New List(Of String))
+            Dim c As Dictionary(Of String, String) = Libro(Path.Combine(Carpeta, "Impresion", "Comparacion 1 I-1 AUT 2026-1.xls"), New List(Of String))
             Dim filas As New List(Of String)
             For fila As Integer = 1 To 3
                 filas.Add(String.Join("|", c("Comparacion!A" & fila), c("Comparacion!B" & fila), c("Comparacion!C" & fila),
@@ -72,6 +72,24 @@ Public Class ExcelTests
                           "1002|Centro de Salud Dos|7|70|100|25", "1001|Centro de Salud Uno|6|60|50|75"}, filas)
 
             f.Close()
+            Assert.True(p.MenuItem3.Enabled)
+            p.Close()
+        End SyncLock
+    End Sub
+
+    ' Comparacion before any evaluation has results: its message only, and Cerrar, focused past
+    ' the empty grid, closes it and gives the menu entry back.
+    <Fact>
+    Public Sub ComparacionSinResultadosSoloAvisa()
+        SyncLock Bloqueo
+            NuevaBase(Catalogos())
+            Dim p As frmPrincipal = Principal()
+            p.MenuItem3.PerformClick()
+            Dim f As ComEv = Hijo(Of ComEv)(p)
+            f.Button2.Focus()
+            f.Button2.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("No Existe Ninguna Evaluaciòn para Poder Comparar", TodosLosMensajes())
             Assert.True(p.MenuItem3.Enabled)
             p.Close()
         End SyncLock
