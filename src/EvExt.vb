@@ -385,27 +385,27 @@ Public Class EvExt
 
             Sql = "Select  distinct * from Rpta_Evaluaciones_Generadas "
             Sql = Sql + "where  id_fase='AUT' and Cod_Estable='" & General.Cod_est & "'"
-            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-            Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+            Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
 
             If General.Consulta(Sql).Rows.Count > 0 Then dtg.Rows.Add(General.Consulta(Sql).Rows(0).ItemArray)
 
             Sql = "Select  distinct * from ResultadosGenerales "
             Sql = Sql + "where  id_fase='AUT' and Cod_Estable='" & General.Cod_est & "'"
-            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-            Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+            Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
             If General.Consulta(Sql).Rows.Count > 0 Then dtr.Rows.Add(General.Consulta(Sql).Rows(0).ItemArray)
 
             Sql = "Select  distinct * from Rpta_Evaluaciones_Generadas "
             Sql = Sql + "where  id_fase='EPA' and Cod_Estable='" & General.Cod_est & "'"
-            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-            Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+            Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
             If General.Consulta(Sql).Rows.Count > 0 Then dtg.Rows.Add(General.Consulta(Sql).Rows(0).ItemArray)
 
             Sql = "Select  distinct * from ResultadosGenerales "
             Sql = Sql + "where  id_fase='EPA' and Cod_Estable='" & General.Cod_est & "'"
-            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-            Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+            Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+            Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
             If General.Consulta(Sql).Rows.Count > 0 Then dtr.Rows.Add(General.Consulta(Sql).Rows(0).ItemArray)
 
             Sql = "Select Distinct * from Rpta_Evaluaciones_Generadas "
@@ -459,7 +459,7 @@ Public Class EvExt
                     Select Case cad
                         Case "ext"
                             ImpimirEValExt()
-                        Case "aut"
+                        Case "aut", "epa"
                             ImpimirEVal()
                     End Select
                 End If
@@ -539,11 +539,12 @@ Public Class EvExt
 
         If File.Exists(Application.StartupPath & "/minsa.jpg") Then
             ' Cargamos el archivo del Logo
+            If Not LOGO.Image Is Nothing Then LOGO.Image.Dispose()
             LOGO.Image = New System.Drawing.Bitmap(Application.StartupPath & "/minsa.jpg")
         End If
 
         Pagina = 0
-        If cbfase.SelectedValue = "EPA" And General.Cod_est <> cod_Est1 Then
+        If cbfase.SelectedValue = "EPA" And cbestab1.SelectedValue <> cbestab2.SelectedValue Then
             Call AlmResuls()
 
             Sql = " where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and "
@@ -558,19 +559,19 @@ Public Class EvExt
                     Call AlmResuls()
 
                     Sql = "where  id_fase='AUT' and Cod_Estable='" & General.Cod_est & "'"
-                    Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-                    Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+                    Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+                    Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='AUT' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
                     AlmResultTab(Sql, dtc, dtm, dte)
 
 
                     Sql = "where  id_fase='EPA' and Cod_Estable='" & General.Cod_est & "'"
-                    Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano<=" & General.ano & ") "
-                    Sql = Sql + " and periodo=(select max(periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and periodo<=" & General.perio & ") "
+                    Sql = Sql + " and ano =(select max(ano) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
+                    Sql = Sql + " and ano*100+periodo=(select max(ano*100+periodo) from ResultadosGenerales where id_fase='EPA' and Cod_Estable='" & General.Cod_est & "' and ano*100+periodo<=" & General.ano * 100 + General.perio & ") "
                     AlmResultTab(Sql, dtcc, dtmc, dtec)
 
                     AlmResultTab(" where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and id_fase='" & General.Fse & "' and Cod_Estable='" & General.Cod_est & "'", dtccc, dtmcc, dtecc)
                     Ext = True
-                Case "aut"
+                Case "aut", "epa"
                     Call AlmResuls()
                     AlmResultTab(" where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and id_fase='" & General.Fse & "' and Cod_Estable='" & General.Cod_est & "'", dtc, dtm, dte)
                     Ext = False
@@ -834,7 +835,8 @@ Public Class EvExt
             sp3 = ""
             While i < ACadena.Length
                 sp3 = sp3 & Space(1) & ACadena.GetValue(i)
-                If Len(sp3) > c1 Then
+                ' A word longer than a whole line takes a line of its own.
+                If Len(sp3) > c1 And sp3 <> Space(1) & ACadena.GetValue(i) Then
                     k += 1
                     sp3 = sp3.Substring(1, Len(sp3) - Len(ACadena.GetValue(i) & Space(1)))
                     i -= 1

@@ -180,8 +180,8 @@ Public Class EvalRecib
                 f = Me.MdiParent
                 f.Enabled = False
                 Me.Cursor = Cursors.WaitCursor
-                ' The wait cursor covers only the extraction. If Descomprimir throws, the cursor
-                ' is not restored here.
+                ' The wait cursor covers only the extraction; the Finally restores it if
+                ' Descomprimir throws.
                 zUtil.Descomprimir("", OFD.FileName, False, False)
                 Me.Cursor = Cursors.Default
                 ' Reads the file whose path is the archive path minus its last 5 characters (the
@@ -213,6 +213,7 @@ Public Class EvalRecib
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Recepcion de Resultados de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Me.Cursor = Cursors.Default
             Me.Show()
             f.Enabled = True
             frml.Close()
@@ -366,7 +367,8 @@ Public Class EvalRecib
 
     ''' <summary>
     ''' Saves the rows selected by the radio buttons. MSG becomes "Yes" once a non-empty set has
-    ''' been processed, and the caller uses it to decide whether to show the confirmation.
+    ''' been processed, and goes back to "" when the transaction fails; the caller uses it to
+    ''' decide whether to show the confirmation.
     ''' </summary>
     Private Sub ActualEVal()
         ' These stored-row snapshots are taken before the transaction starts. UpExist walks them,
@@ -414,12 +416,16 @@ Public Class EvalRecib
         Catch ex As OleDb.OleDbException
             Dim o As OleDbException = CType(ex, OleDbException)
             myTrans.Rollback()
+            ' Nothing was saved, so the caller shows no confirmation.
+            MSG = ""
             MessageBox.Show("Error general en la base de datos: " & vbCrLf & o.Message, "Error Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As DBConcurrencyException
             Dim o As DBConcurrencyException = CType(ex, DBConcurrencyException)
             myTrans.Rollback()
+            MSG = ""
             MessageBox.Show("Lo siento, los datos fueron actualizados por otro usuario: " & vbCrLf & o.Message, "Error Concurrencia", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
+            MSG = ""
             MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         General.dbcon.Close()

@@ -118,12 +118,12 @@ Public Class EvalSend
                         path &= "\"
                     End If
                     ' The name carries the date and time to the minute, so two exports in the same
-                    ' minute produce the same name and reach the overwrite prompt.
+                    ' minute produce the same archive name and reach the overwrite prompt.
                     Dim Sfilename As String = path & "Acreditacion_Envio" & Format(Now(), "yyyyMMdd_HHmm") & ".Eval"
-                    If Not File.Exists(Sfilename) Then
+                    If Not File.Exists(Sfilename & ".ERES") Then
                         Me.GenerarArchivo(ds, Sfilename)
                     Else
-                        Dim resp As DialogResult = MessageBox.Show("Ya existe un archivo" & vbCrLf & Sfilename & vbCrLf & "Desea Sobre escribir el achivo o no", "Envio de Resultados de Evaluaciones", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+                        Dim resp As DialogResult = MessageBox.Show("Ya existe un archivo" & vbCrLf & Sfilename & ".ERES" & vbCrLf & "Desea Sobre escribir el achivo o no", "Envio de Resultados de Evaluaciones", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                         If resp = Windows.Forms.DialogResult.Yes Then
                             Me.GenerarArchivo(ds, Sfilename)
                         End If
@@ -496,14 +496,19 @@ Public Class EvalSend
         ' The order matters. The XML is written first, then the evaluations are marked as sent,
         ' then the XML is compressed to the same name plus ".ERES", and the uncompressed file is
         ' deleted. For example, ...\Acreditacion_EnvioyyyyMMdd_HHmm.Eval ends up as
-        ' ...\Acreditacion_EnvioyyyyMMdd_HHmm.Eval.ERES.
-        General.crearXml(ds, sfilename)
-        Me.ActualEVal(ds.Tables("Evaluacion"))
-        zUtil.Comprimir(files, sfilename & ".ERES", False)
-        File.Delete(sfilename)
-        Me.Show()
-        MI.Enabled = True
-        frm.Close()
+        ' ...\Acreditacion_EnvioyyyyMMdd_HHmm.Eval.ERES. Nothing is compressed when the
+        ' evaluations could not be marked; the uncompressed file goes, and this screen and the
+        ' main window come back, whichever way the steps end.
+        Try
+            General.crearXml(ds, sfilename)
+            If Not Me.ActualEVal(ds.Tables("Evaluacion")) Then Exit Sub
+            zUtil.Comprimir(files, sfilename & ".ERES", False)
+        Finally
+            Me.Show()
+            MI.Enabled = True
+            frm.Close()
+            File.Delete(sfilename)
+        End Try
         MI = Nothing
         MessageBox.Show("Se creo satisfactoriamente el archivo " & vbCrLf & sfilename & ".ERES" & vbCrLf & _
             "Ahora puede Enviar el archivo a su destino corespondiente", "Envio de Resultados de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -511,7 +516,7 @@ Public Class EvalSend
         rbdes.Checked = False
     End Sub
 
-    Private Sub ActualEVal(ByVal dt As DataTable)
+    Private Function ActualEVal(ByVal dt As DataTable) As Boolean
         General.Conexion()
         Dim dbcom As OleDbCommand
         Dim Dr As DataRow
@@ -547,6 +552,7 @@ Public Class EvalSend
             Next
             Application.DoEvents()
             trans.Commit()
+            ActualEVal = True
         Catch ex As OleDbException
             trans.Rollback()
             MessageBox.Show("Error general en la base de datos: " & vbCrLf & ex.Message, "Error Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -554,10 +560,11 @@ Public Class EvalSend
             trans.Rollback()
             MessageBox.Show("Lo siento, los datos fueron actualizados por otro usuario: " & vbCrLf & ex.Message, "Error Concurrencia", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
+            trans.Rollback()
             MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after every path through the method, since no catch rethrows.
         dbcon.Close()
-    End Sub
+    End Function
 #End Region
 End Class

@@ -162,6 +162,8 @@ Module General
             ' Only the first result table is returned.
             Return dts.Tables(0)
         Catch ex As Exception
+            ' A query that fails leaves no connection open on the file.
+            If Not dbcon Is Nothing Then dbcon.Close()
             Throw (New Exception("Error:" & vbCrLf & ex.Message))
         End Try
     End Function
@@ -177,9 +179,30 @@ Module General
         Next
         Dim dt As New DataTable
         Dim dta As New OleDb.OleDbDataAdapter(cmd)
-        dta.Fill(dt)
-        dbcon.Close()
+        Try
+            dta.Fill(dt)
+        Finally
+            dbcon.Close()
+        End Try
         Return dt
+    End Function
+
+    ''' <summary>
+    ''' The form a password is kept in (Usuarios.passuser): a random salt and the PBKDF2 hash of the
+    ''' password, both in Base64, as "salt:hash". Passwords count without regard to case, so the
+    ''' lower-case text is hashed. Given the stored form, its salt is used again, so the result
+    ''' equals it only for the same password.
+    ''' </summary>
+    Public Function HashClave(ByVal Clave As String, Optional ByVal Guardada As String = "") As String
+        Dim sal(15) As Byte
+        If Guardada.Contains(":") Then
+            sal = Convert.FromBase64String(Guardada.Split(":"c)(0))
+        Else
+            Security.Cryptography.RandomNumberGenerator.Create().GetBytes(sal)
+        End If
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes(Clave.ToLower, sal, 10000, Security.Cryptography.HashAlgorithmName.SHA256)
+            Return Convert.ToBase64String(sal) & ":" & Convert.ToBase64String(kdf.GetBytes(32))
+        End Using
     End Function
 
     Public Sub Activar_Desactivar(ByVal Valor As Boolean, ByVal ParamArray cmb() As ComboBox) 'FUNCION PARA HABILITAR O DESABILITAR UN COMBO
@@ -366,10 +389,12 @@ Module General
         ' With no resolver, external entities and DTD references in the file are not fetched.
         objStreamReader.XmlResolver = Nothing
 
-        ds.ReadXml(objStreamReader, XmlReadMode.ReadSchema)
-
-        objStreamReader.Close()
-        objStream.Close()
+        Try
+            ds.ReadXml(objStreamReader, XmlReadMode.ReadSchema)
+        Finally
+            objStreamReader.Close()
+            objStream.Close()
+        End Try
 
     End Sub
 
@@ -385,12 +410,15 @@ Module General
             ' constraint.
             objTable.BeginLoadData()
         Next
-        ds.ReadXml(objStreamReader, XmlReadMode.ReadSchema)
-        For Each objTable In ds.Tables
-            objTable.EndLoadData()
-        Next
-        objStreamReader.Close()
-        objStream.Close()
+        Try
+            ds.ReadXml(objStreamReader, XmlReadMode.ReadSchema)
+            For Each objTable In ds.Tables
+                objTable.EndLoadData()
+            Next
+        Finally
+            objStreamReader.Close()
+            objStream.Close()
+        End Try
     End Sub
 
 #End Region

@@ -114,7 +114,7 @@ Partial Public Class InEval
         Try
             ' The text boxes change only when a row is found. Otherwise they keep the previous
             ' facility's values.
-            Sql = "select * from Localizacion_Est Where E.IdMinsa_Est='" & SqlTexto(cbestab.SelectedValue) & "'"
+            Sql = "select * from Localizacion_Est Where IdMinsa_Est='" & SqlTexto(cbestab.SelectedValue) & "'"
             Dim dt As DataTable = General.Consulta(Sql)
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow = dt.Rows(0)
@@ -422,7 +422,7 @@ Partial Public Class InEval
         Dim dr As DataRow
         Dim Id_disaSS, Des_disaSS, Id_RedSS, Des_RedSS, Id_MRedSS, Des_MRedSS, Id_DptoSS, Nom_DptoSS, Id_ProvSS, Nom_provSS, Id_DistSS, Nom_DistSS As String
 
-        Sql = "select * from Localizacion_Est Where E.IdMinsa_Est='" & SqlTexto(cbestab.SelectedValue) & "'"
+        Sql = "select * from Localizacion_Est Where IdMinsa_Est='" & SqlTexto(cbestab.SelectedValue) & "'"
         Dim dt As New DataTable
         dt = General.Consulta(Sql)
         ' At least one location row must exist for the facility. With none, this throws before the

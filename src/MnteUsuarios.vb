@@ -76,7 +76,7 @@ Public Class MnteUsuarios
             dtc = dt1.DataSource
             If Usuario <> "" And Clave <> "" Then
                 For Each uf In dtc.Rows
-                    If Usuario.ToLower = uf!nomuser.ToString.ToLower And Clave.ToLower = uf!passuser.ToString.ToLower Then
+                    If Usuario.ToLower = uf!nomuser.ToString.ToLower Then
                         SwE = True
                     End If
                 Next
@@ -86,7 +86,7 @@ Public Class MnteUsuarios
                         If Clave.ToLower = Confir.ToLower Then
                             Sql = "UPDATE usuarios SET passuser=? "
                             Sql = Sql & "Where nomuser=?"
-                            actualizar(Sql, Clave, Usuario)
+                            actualizar(Sql, General.HashClave(Clave), Usuario)
                             Me.btneliminar.Enabled = True
                             Id_User = 0
                         Else
@@ -105,7 +105,7 @@ Public Class MnteUsuarios
                         If Clave.ToLower = Confir.ToLower Then
                             Sql = "insert into usuarios (nomuser,passuser) "
                             Sql = Sql & "values(?,?)"
-                            actualizar(Sql, Usuario, Clave)
+                            actualizar(Sql, Usuario, General.HashClave(Clave))
                             Me.btneliminar.Enabled = True
                             Id_User = 0
                         Else

@@ -190,5 +190,6 @@ Partial Public Class frmPrincipal
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show("Error:" & vbCrLf & ex.Message, "Menu Principal", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
         End Try
+        fr.Dispose()
     End Sub
 End Class

@@ -27,9 +27,10 @@ Public Class frmmain
                 MessageBox.Show("Debe ingresar el Usuario y la Clave", "Ingreso al Sistema", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            ' Names and passwords are compared without regard to case, as MnteUsuarios does.
+            ' Names and passwords are compared without regard to case, as MnteUsuarios does; the
+            ' password through its stored hash.
             For Each uf As DataRow In General.Consulta("select * from Usuarios ").Rows
-                If Usuario.ToLower = uf!nomuser.ToString.ToLower And Clave.ToLower = uf!passuser.ToString.ToLower Then
+                If Usuario.ToLower = uf!nomuser.ToString.ToLower AndAlso uf!passuser.ToString = General.HashClave(Clave, uf!passuser.ToString) Then
                     General.Usuario = uf!nomuser.ToString
                     Me.DialogResult = DialogResult.OK
                     Exit Sub

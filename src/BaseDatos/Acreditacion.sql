@@ -1,8 +1,9 @@
 -- Esquema de la base de datos Acreditacion.mdb (tablas y consultas guardadas).
 -- Las fechas se guardan como el texto que escribe el programa.
 
+-- passuser guarda la clave como la deja General.HashClave; la del usuario admin es admin.
 CREATE TABLE Usuarios (iduser INTEGER PRIMARY KEY AUTOINCREMENT, nomuser TEXT, passuser TEXT);
-INSERT INTO Usuarios (nomuser, passuser) VALUES ('admin', 'admin');
+INSERT INTO Usuarios (nomuser, passuser) VALUES ('admin', '8Tf+QLcs1uLtXIcHea+iTQ==:3vUoX7VSNLIwg367dXGf4HMek1HAgunIFIXfzCz4ycA=');
 
 -- Catalogos (Recibir Codigos los inserta por posicion: el orden de las columnas cuenta).
 CREATE TABLE anno_periodo (anno INTEGER, Periodo INTEGER);

@@ -2,8 +2,7 @@
 ' throws). Compiled into the program, it takes the place of the framework's types and hands the
 ' work on to SQLite through Debian's Mono.Data.Sqlite. It opens the file named by "Data Source="
 ' and takes the Jet SQL of the program as written: DELETE * FROM, + joining text, val, mid,
-' InStr(start, text, find), cstr, a saved query's field named with its table's alias, and ?
-' parameters bound by position.
+' InStr(start, text, find), cstr, and ? parameters bound by position.
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -175,15 +174,6 @@ Namespace Global.System.Data.OleDb
 
         Public Function Traducir(ByVal sql As String, ByRef parametros As Integer) As String
             sql = Regex.Replace(sql, "\bdelete\s+\*\s+from\b", "DELETE FROM", RegexOptions.IgnoreCase)
-            ' Names a query declares, so that other qualifiers (a saved query's inner alias) drop.
-            Dim nombres As New Hashtable(StringComparer.OrdinalIgnoreCase)
-            For Each m As Match In Regex.Matches(QuitarTextos(sql), "\b(?:from|join)\s+(\w+)(?:\s+(?:as\s+)?(\w+))?", RegexOptions.IgnoreCase)
-                nombres(m.Groups(1).Value) = True
-                If m.Groups(2).Success Then nombres(m.Groups(2).Value) = True
-            Next
-            For Each m As Match In Regex.Matches(QuitarTextos(sql), "\bas\s+(\w+)", RegexOptions.IgnoreCase)
-                nombres(m.Groups(1).Value) = True
-            Next
 
             Dim sb As New StringBuilder
             Dim funciones As New Stack
@@ -216,13 +206,6 @@ Namespace Global.System.Data.OleDb
                     Dim despues As String = sql.Substring(i + 1).TrimStart().ToLower()
                     If ultimo = "'" OrElse ultimo = "cstr" OrElse despues.StartsWith("'") OrElse despues.StartsWith("cstr(") Then token = "||"
                 ElseIf Char.IsLetter(ch) OrElse ch = "_"c Then
-                    Dim m As Match = Regex.Match(sql.Substring(i), "^(\w+)\.(\w+|\*)")
-                    If m.Success AndAlso Not nombres.ContainsKey(m.Groups(1).Value) Then
-                        sb.Append(m.Groups(2).Value)
-                        i += m.Length
-                        ultimo = ""
-                        Continue While
-                    End If
                     token = Regex.Match(sql.Substring(i), "^\w+").Value
                     consumido = token.Length
                 End If
@@ -231,10 +214,6 @@ Namespace Global.System.Data.OleDb
                 If Not Char.IsWhiteSpace(ch) Then ultimo = tipo
             End While
             Return sb.ToString()
-        End Function
-
-        Private Function QuitarTextos(ByVal sql As String) As String
-            Return Regex.Replace(sql, "'([^']|'')*'", "''")
         End Function
 
         Friend Function Texto(ByVal valor As Object) As String

@@ -118,6 +118,34 @@ Public Class ReporteTests
             Assert.Matches("Puntaje +: +3\.00 +6\.00 +12\.00", paginas(0))
             Assert.Matches("C2\.Atencion +2\.00 +20\.00% +4\.00 +40\.00% +8\.00 +80\.00%", paginas(0))
             Assert.Matches("M1-1\.Planeamiento +1\.00 +20\.00% +2\.00 +40\.00% +4\.00 +80\.00%", String.Join("", paginas))
+
+            ' The latest AUT before the external one may be of an earlier year and a later period.
+            For Each tabla As String In {"Criterio", "Categoria", "Macroproceso", "Estandar"}
+                Ejecutar("UPDATE Rpta_Evaluacion_" & tabla & " SET Ano = 2025, Periodo = 2 WHERE Id_fase = 'AUT';")
+            Next
+            paginas = PaginasImpresas(f)
+            Assert.Matches("Fase +: +Autoevaluacion +Evaluacion de Pares +Evaluacion Externa", paginas(0))
+            Assert.Matches("C2\.Atencion +2\.00 +20\.00% +4\.00 +40\.00% +8\.00 +80\.00%", paginas(0))
+            Assert.Equal("", TodosLosMensajes())
+            p.Close()
+        End SyncLock
+    End Sub
+
+    ' EPA with the same facility in both choices prints it alone, as AUT does; a word of its name
+    ' longer than a line takes a line of its own.
+    <Fact>
+    Public Sub UnaEvaluacionDeParesDeUnSoloEstablecimientoSaleSola()
+        SyncLock Bloqueo
+            NuevaBase(Catalogos() & Evaluacion("EPA", 2) & "UPDATE Rpta_Evaluacion_Criterio SET Des_Est = 'Hospital Otorrinolaringologicoespecializado';")
+            Dim p As frmPrincipal = Principal()
+            Dim f As EvExt = Listar(p, "EPA")
+            Assert.Equal(f.cbestab1.SelectedValue, f.cbestab2.SelectedValue)
+
+            Dim paginas As String() = PaginasImpresas(f)
+            Assert.Matches("Establecimiento: *Hospital\s+Otorrinolaringologicoespecializado\s+Tipo de Establecimiento", paginas(0))
+            Assert.Matches("Fase: *Evaluacion de Pares", paginas(0))
+            Assert.Matches("Resultado Global: *6\.00 *Puntos *-> *30\.00 *%", paginas(0))
+            Assert.Matches("C2\.Atencion +4\.00 +40\.00%", paginas(0))
             Assert.Equal("", TodosLosMensajes())
             p.Close()
         End SyncLock

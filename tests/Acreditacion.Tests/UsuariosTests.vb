@@ -12,8 +12,22 @@ Public Class UsuariosTests
         Application.DoEvents()
     End Sub
 
+    ' The sign-in dialog given a user and a password: True when it lets the user in.
+    Private Function Entra(ByVal usuario As String, ByVal clave As String) As Boolean
+        Dim fm As New frmmain
+        AddHandler fm.Shown, Sub()
+                                 fm.txtUsuario.Text = usuario
+                                 fm.txtClave.Text = clave
+                                 fm.btnAceptar.PerformClick()
+                                 If fm.DialogResult <> DialogResult.OK Then fm.btnCancelar.PerformClick()
+                             End Sub
+        Entra = fm.ShowDialog() = DialogResult.OK
+        fm.Close()
+    End Function
+
     ' Herramientas > Mantenimiento Tablas > Usuarios: Generar lists the users, Actualizar adds a
-    ' new one who can then sign in, and a click on its row followed by Eliminar deletes it.
+    ' new one who can then sign in, Actualizar again changes its password, and a click on its row
+    ' followed by Eliminar deletes it.
     <Fact>
     Public Sub AgregaUnUsuarioQueEntraYLoElimina()
         SyncLock Bloqueo
@@ -29,18 +43,20 @@ Public Class UsuariosTests
             f.txtconfirmar.Text = "clave1"
             f.btnAdicionar.PerformClick()
             Dim filas As DataTable = Leer("select iduser, passuser from Usuarios where nomuser='pepe'")
-            Assert.Equal("clave1", filas.Rows(0)("passuser"))
+            ' The password is kept only as its hash.
+            Assert.DoesNotContain("clave1", CStr(filas.Rows(0)("passuser")))
             Assert.Equal("pepe", f.dt1(1, 1))
             Assert.Equal(filas.Rows(0)("iduser"), f.dt1(1, 0))
+            Assert.True(Entra("pepe", "clave1"))
 
-            Dim fm As New frmmain
-            AddHandler fm.Shown, Sub()
-                                     fm.txtUsuario.Text = "pepe"
-                                     fm.txtClave.Text = "clave1"
-                                     fm.btnAceptar.PerformClick()
-                                 End Sub
-            Assert.Equal(DialogResult.OK, fm.ShowDialog())
-            fm.Close()
+            f.txtusuario.Text = "pepe"
+            f.txtClave.Text = "clave2"
+            f.txtconfirmar.Text = "clave2"
+            f.btnAdicionar.PerformClick()
+            Assert.StartsWith("El usuario pepe ya existe", TodosLosMensajes())
+            Assert.True(Entra("pepe", "CLAVE2"))
+            Assert.False(Entra("pepe", "clave1"))
+            Mensajes.Clear()
 
             Clic(f.dt1, 1, 1)
             Assert.Equal("pepe", f.txtusuario.Text)
