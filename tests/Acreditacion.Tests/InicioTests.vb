@@ -6,24 +6,9 @@ Public Class InicioTests
     Public Sub ElPrimerUsuarioEntraYUnaClaveErradaNo()
         SyncLock Bloqueo
             NuevaBase()
-            Dim fp As New frmmain
-            AddHandler fp.Shown, Sub()
-                                     fp.txtUsuario.Text = "Admin"
-                                     fp.txtClave.Text = "admin"
-                                     fp.btnAceptar.PerformClick()
-                                 End Sub
-            Assert.Equal(DialogResult.OK, fp.ShowDialog())
+            Assert.True(Entra("Admin", "admin"))
             Assert.Equal("admin", General.Usuario)
-            fp.Close()
-
-            Dim fm As New frmmain
-            AddHandler fm.Shown, Sub()
-                                     fm.txtUsuario.Text = "admin"
-                                     fm.txtClave.Text = "otra"
-                                     fm.btnAceptar.PerformClick()
-                                     fm.btnCancelar.PerformClick()
-                                 End Sub
-            Assert.Equal(DialogResult.Cancel, fm.ShowDialog())
+            Assert.False(Entra("admin", "otra"))
             Assert.Equal("Usuario o Clave incorrectos", TodosLosMensajes())
         End SyncLock
     End Sub

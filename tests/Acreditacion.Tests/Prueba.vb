@@ -90,6 +90,22 @@ Public Module Prueba
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' The sign-in dialog as Main shows it, given a user and a password: True when it returns OK;
+    ''' else Cancelar closes it.
+    ''' </summary>
+    Public Function Entra(ByVal usuario As String, ByVal clave As String) As Boolean
+        Dim fm As New frmmain
+        AddHandler fm.Shown, Sub()
+                                 fm.txtUsuario.Text = usuario
+                                 fm.txtClave.Text = clave
+                                 fm.btnAceptar.PerformClick()
+                                 If fm.DialogResult <> DialogResult.OK Then fm.btnCancelar.PerformClick()
+                             End Sub
+        Entra = fm.ShowDialog() = DialogResult.OK
+        fm.Close()
+    End Function
+
     ''' <summary>An item picked in a combo by the user, who commits the choice.</summary>
     Public Sub Elegir(ByVal combo As ComboBox, ByVal indice As Integer)
         combo.SelectedIndex = indice

@@ -12,19 +12,6 @@ Public Class UsuariosTests
         Application.DoEvents()
     End Sub
 
-    ' The sign-in dialog given a user and a password: True when it lets the user in.
-    Private Function Entra(ByVal usuario As String, ByVal clave As String) As Boolean
-        Dim fm As New frmmain
-        AddHandler fm.Shown, Sub()
-                                 fm.txtUsuario.Text = usuario
-                                 fm.txtClave.Text = clave
-                                 fm.btnAceptar.PerformClick()
-                                 If fm.DialogResult <> DialogResult.OK Then fm.btnCancelar.PerformClick()
-                             End Sub
-        Entra = fm.ShowDialog() = DialogResult.OK
-        fm.Close()
-    End Function
-
     ' Herramientas > Mantenimiento Tablas > Usuarios: Generar lists the users, Actualizar adds a
     ' new one who can then sign in, Actualizar again changes its password, and a click on its row
     ' followed by Eliminar deletes it.
