@@ -373,11 +373,11 @@ Public Class EvExt
             dtr = General.Consulta(Sql)
         ElseIf General.Fse.ToLower = "epa" Then
             Sql = "Select Distinct * from Rpta_Evaluaciones_Generadas " & _
-            "where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and  id_fase='" & General.Fse & "' and Cod_Estable in ('" & General.Cod_est & "','" & cod_Est1 & "')"
+            "where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and  id_fase='" & General.Fse & "' and Cod_Estable in ('" & General.Cod_est & "','" & cod_Est1 & "') order by Cod_Estable"
             dtg = General.Consulta(Sql)
 
             Sql = "Select Distinct * From ResultadosGenerales  " & _
-            "where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and  id_fase='" & General.Fse & "' and Cod_Estable in ('" & General.Cod_est & "','" & cod_Est1 & "')"
+            "where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and  id_fase='" & General.Fse & "' and Cod_Estable in ('" & General.Cod_est & "','" & cod_Est1 & "') order by Cod_Estable"
             dtr = General.Consulta(Sql)
         ElseIf General.Fse.ToLower = "ext" Then
             dtg = General.Consulta("Select * from Rpta_Evaluaciones_Generadas where ano=-1")

@@ -259,98 +259,101 @@ Public Class Fimp
         Dim oSheet As Excel.Worksheet
         Dim oSheets As Excel.Sheets
         Dim oApp As Excel.Application = New Excel.ApplicationClass
+        Try
 
-        oBook = oApp.Workbooks.Open(rutaf)
-        ' The file is saved under the output path before any edits, so the later Save writes to
-        ' the output file and the template stays unchanged.
-        oBook.SaveAs(ruta)
+            oBook = oApp.Workbooks.Open(rutaf)
+            ' The file is saved under the output path before any edits, so the later Save writes to
+            ' the output file and the template stays unchanged.
+            oBook.SaveAs(ruta)
 
-        oSheets = oBook.Worksheets
+            oSheets = oBook.Worksheets
 
-        'Datatable para el llenado del formato
-        Sql = "SELECT Distinct Cod_Macroproceso, Macroproceso FROM Formato_Final Where Id_tEst='" & SqlTexto(cbtipo.SelectedValue) & "'"
-        Sql &= " order by Cod_Macroproceso"
+            'Datatable para el llenado del formato
+            Sql = "SELECT Distinct Cod_Macroproceso, Macroproceso FROM Formato_Final Where Id_tEst='" & SqlTexto(cbtipo.SelectedValue) & "'"
+            Sql &= " order by Cod_Macroproceso"
 
-        dtm = Consulta(Sql)
+            dtm = Consulta(Sql)
 
-        For Each row As DataRow In dtm.Rows
-            i += 1
-            ' The template must hold at least one sheet. Every later index is created by the copy
-            ' at the end of the loop.
-            oSheet = CType(oSheets.Item(i), Excel.Worksheet)
-            oSheet.Name = row.Item(0) 'COLOCADA EL NOMBRE AL SHEET
-            oSheet.Range("D3").Value = row.Item(1)
+            For Each row As DataRow In dtm.Rows
+                i += 1
+                ' The template must hold at least one sheet. Every later index is created by the copy
+                ' at the end of the loop.
+                oSheet = CType(oSheets.Item(i), Excel.Worksheet)
+                oSheet.Name = row.Item(0) 'COLOCADA EL NOMBRE AL SHEET
+                oSheet.Range("D3").Value = row.Item(1)
 
 
-            ' Row 10 is both the format template and the first data row, so only its contents are
-            ' cleared and its formatting is kept for the copies made below.
-            oSheet.Range("B10:H10").ClearContents()
-            ' Removes the leftover rows below the template row, which may still hold data copied
-            ' from the previous sheet. The last row is 10 plus the total number of criteria loaded in
-            ' the grid, e.g. B11:H130 for 120 criteria.
-            oSheet.Range("B11:H" & dtd.Rows.Count + 10).Delete()
+                ' Row 10 is both the format template and the first data row, so only its contents are
+                ' cleared and its formatting is kept for the copies made below.
+                oSheet.Range("B10:H10").ClearContents()
+                ' Removes the leftover rows below the template row, which may still hold data copied
+                ' from the previous sheet. The last row is 10 plus the total number of criteria loaded in
+                ' the grid, e.g. B11:H130 for 120 criteria.
+                oSheet.Range("B11:H" & dtd.Rows.Count + 10).Delete()
 
-            Sql = "SELECT  Cod_Estandar, Estandar FROM Formato_Final Where Id_tEst='" & SqlTexto(Me.cbtipo.SelectedValue) & "' And Cod_Macroproceso='" & SqlTexto(row("Cod_Macroproceso")) & "'"
-            Sql &= " group by cod_estandar,estandar order by cod_estandar,val(mid(Cod_Estandar,InStr(1,Cod_Estandar,'-')+1)) asc"
-            dte = Consulta(Sql)
+                Sql = "SELECT  Cod_Estandar, Estandar FROM Formato_Final Where Id_tEst='" & SqlTexto(Me.cbtipo.SelectedValue) & "' And Cod_Macroproceso='" & SqlTexto(row("Cod_Macroproceso")) & "'"
+                Sql &= " group by cod_estandar,estandar order by cod_estandar,val(mid(Cod_Estandar,InStr(1,Cod_Estandar,'-')+1)) asc"
+                dte = Consulta(Sql)
 
-            ' Data rows start at row 10 and grow by one row per criterion across all standards of
-            ' the sheet.
-            Dim X As Integer = 10
-            Application.DoEvents()
-            For Each rowe As DataRow In dte.Rows
-                ' Collects the standard codes of this macroprocess, each followed by two spaces.
-                ' The result is written to D7 and reset for the next sheet.
-                depende &= rowe.Item(0)
-                Sql = "Select cod_estandar,cod_criterio,criterio FROM Formato_Final Where Id_tEst='" & SqlTexto(Me.cbtipo.SelectedValue) & "' And Cod_Estandar='" & SqlTexto(rowe("Cod_Estandar")) & "'"
-                Sql &= " group by  cod_estandar,Cod_Criterio,criterio order by cod_estandar,val(mid(Cod_Criterio,InStr(1,Cod_Criterio,'-')+1)) asc, cod_criterio asc"
-                dtc = Consulta(Sql)
+                ' Data rows start at row 10 and grow by one row per criterion across all standards of
+                ' the sheet.
+                Dim X As Integer = 10
                 Application.DoEvents()
-                For Each rowc As DataRow In dtc.Rows
-                    oSheet.Range("A10:H10").Copy()
-                    oSheet.Range("A" & X).PasteSpecial(Excel.XlPasteType.xlPasteFormats, _
-                        Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
-                    oSheet.Range("B" & X).RowHeight = 70
-                    oSheet.Range("B" & X & ":H" & X).Font.Bold = False
-                    oSheet.Range("B" & X).Value = rowc.Item(1)
+                For Each rowe As DataRow In dte.Rows
+                    ' Collects the standard codes of this macroprocess, each followed by two spaces.
+                    ' The result is written to D7 and reset for the next sheet.
+                    depende &= rowe.Item(0)
+                    Sql = "Select cod_estandar,cod_criterio,criterio FROM Formato_Final Where Id_tEst='" & SqlTexto(Me.cbtipo.SelectedValue) & "' And Cod_Estandar='" & SqlTexto(rowe("Cod_Estandar")) & "'"
+                    Sql &= " group by  cod_estandar,Cod_Criterio,criterio order by cod_estandar,val(mid(Cod_Criterio,InStr(1,Cod_Criterio,'-')+1)) asc, cod_criterio asc"
+                    dtc = Consulta(Sql)
+                    Application.DoEvents()
+                    For Each rowc As DataRow In dtc.Rows
+                        oSheet.Range("A10:H10").Copy()
+                        oSheet.Range("A" & X).PasteSpecial(Excel.XlPasteType.xlPasteFormats, _
+                            Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
+                        oSheet.Range("B" & X).RowHeight = 70
+                        oSheet.Range("B" & X & ":H" & X).Font.Bold = False
+                        oSheet.Range("B" & X).Value = rowc.Item(1)
 
 
-                    X += 1
+                        X += 1
+                        Application.DoEvents()
+                    Next
+                    depende &= "  "
                     Application.DoEvents()
                 Next
-                depende &= "  "
+
+
+                oSheet.Range("D7").Value = depende  'ESTABLECIMIENTO RESPONSABLE
+                depende = ""
+
+                ' Each filled sheet is copied right after itself to give the next macroprocess its
+                ' sheet at index i + 1. That is why every sheet is cleared first. The last
+                ' macroprocess makes no copy, so no extra sheet is left. With 3 macroprocesses, sheet
+                ' 1 is copied to make sheet 2, sheet 2 makes sheet 3, and sheet 3 is not copied.
+                If (i < dtm.Rows.Count) Then
+                    oSheet.Copy(, oSheet)
+                End If
                 Application.DoEvents()
+
             Next
 
-
-            oSheet.Range("D7").Value = depende  'ESTABLECIMIENTO RESPONSABLE
-            depende = ""
-
-            ' Each filled sheet is copied right after itself to give the next macroprocess its
-            ' sheet at index i + 1. That is why every sheet is cleared first. The last
-            ' macroprocess makes no copy, so no extra sheet is left. With 3 macroprocesses, sheet
-            ' 1 is copied to make sheet 2, sheet 2 makes sheet 3, and sheet 3 is not copied.
-            If (i < dtm.Rows.Count) Then
-                oSheet.Copy(, oSheet)
+            ' Save runs before the workbooks are closed with SaveChanges False. Without it the filled
+            ' data would be lost.
+            oBook.Save()
+        Finally
+            If Not oBook Is Nothing Then
+                EiminaReferencias(oSheet)
+                EiminaReferencias(oSheets)
+                Dim wb As Excel.Workbook
+                For Each wb In oApp.Workbooks
+                    wb.Close(False)
+                Next
+                EiminaReferencias(oBook)
             End If
-            Application.DoEvents()
-
-        Next
-
-        ' Save runs before the workbooks are closed with SaveChanges False. Without it the filled
-        ' data would be lost.
-        oBook.Save()
-        If Not oBook Is Nothing Then
-            EiminaReferencias(oSheet)
-            EiminaReferencias(oSheets)
-            Dim wb As Excel.Workbook
-            For Each wb In oApp.Workbooks
-                wb.Close(False)
-            Next
-            EiminaReferencias(oBook)
             oApp.Quit()
             EiminaReferencias(oApp)
-        End If
+        End Try
         System.GC.Collect()
 
     End Sub
