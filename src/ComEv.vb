@@ -134,13 +134,19 @@ Public Class ComEv
             File.Delete(ruta)
 
             Dim oApp As New Excel.Application
-            Dim oBook As Excel.Workbook = oApp.Workbooks.Add()
-            Dim oSheet As Excel.Worksheet = CType(oBook.Worksheets.Item(1), Excel.Worksheet)
-            oSheet.Name = "Comparacion"
-            DumpData(DtExp, oSheet.Cells, "1")
-            oBook.SaveAs(ruta)
-            oBook.Close(False)
-            oApp.Quit()
+            Try
+                Dim oBook As Excel.Workbook = oApp.Workbooks.Add()
+                Dim oSheet As Excel.Worksheet = CType(oBook.Worksheets.Item(1), Excel.Worksheet)
+                oSheet.Name = "Comparacion"
+                DumpData(DtExp, oSheet.Cells, "1")
+                oBook.SaveAs(ruta)
+            Finally
+                ' Excel is left with no workbook open and quit, also when the export fails.
+                For Each wb As Excel.Workbook In oApp.Workbooks
+                    wb.Close(False)
+                Next
+                oApp.Quit()
+            End Try
 
             If MessageBox.Show("Ya se realizó la Exportación de la Comparacion de Evaluaciones" & vbCrLf & "El Archivo esta ubicado en: " & vbCrLf & ruta & vbCrLf & "¿Desea Abrir el Archivo?", "Comparacion de Evaluaciones", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 AbrirExcel(ruta)
