@@ -75,6 +75,7 @@ Public Class GetCodEval
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Recepcion de Codigos Internos", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Me.Cursor = Cursors.Default
             Me.Show()
             f.Enabled = True
             frm.Close()
