@@ -41,7 +41,7 @@ Public Class ComEv
 
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
-            CType(Me.MdiParent, frmPrincipal).MenuItem3.Enabled = True
+            CType(Me.MdiParent, frmPrincipal).Mnu_Rep_Com.Enabled = True
             CType(MdiParent, frmPrincipal).TbMain.Buttons(7).Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)

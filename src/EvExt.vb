@@ -59,7 +59,7 @@ Public Class EvExt
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
 
-            CType(Me.MdiParent, frmPrincipal).MenuItem4.Enabled = True
+            CType(Me.MdiParent, frmPrincipal).Mnu_Rep_Res.Enabled = True
 
             CType(MdiParent, frmPrincipal).TbMain.Buttons(6).Enabled = True
         Catch ex As Exception

@@ -43,7 +43,7 @@ Public Class Form2
 
     ''' <summary>Da de nuevo la entrada del menu y el boton que abren esta pantalla.</summary>
     Protected Overridable Sub Devolver(ByVal p As frmPrincipal)
-        p.MenuItem2.Enabled = True
+        p.Mnu_Eval_Dig.Enabled = True
         p.TbMain.Buttons(2).Enabled = True
     End Sub
 

@@ -22,7 +22,7 @@ Public Class GetCodEval
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             ' Turns the menu item back on when this form closes.
-            CType(Me.MdiParent, frmPrincipal).MenuItem7.Enabled = True
+            CType(Me.MdiParent, frmPrincipal).Mnu_Her_Rec.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Recepcion de Codigos Internos", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -27,7 +27,7 @@ Public Class RepEvals
 
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
-            CType(Me.MdiParent, frmPrincipal).MenuItem8.Enabled = True
+            CType(Me.MdiParent, frmPrincipal).Mnu_Rep_Lis.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Listado de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

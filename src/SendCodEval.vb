@@ -28,7 +28,7 @@ Public Class SendCodEval
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             ' Turns the menu item back on when this form closes.
-            CType(Me.MdiParent, frmPrincipal).MenuItem5.Enabled = True
+            CType(Me.MdiParent, frmPrincipal).Mnu_Her_Env.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Envio de Codigos Internos", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -30,16 +30,16 @@ Partial Public Class frmPrincipal
     Friend WithEvents Mnu_Her As System.Windows.Forms.MenuItem
     Friend WithEvents Mnu_Her_Mt As System.Windows.Forms.MenuItem
     Friend WithEvents Mnu_Her_Mt_Es As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Ayu As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem25 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem26 As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Ayu_Ac As System.Windows.Forms.MenuItem
     Friend WithEvents Mnu_Eval_Re As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Eval_Dig As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Rep_Com As System.Windows.Forms.MenuItem
     Friend WithEvents mnu_Mod_Eval As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Rep_Res As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Her_Env As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Her_Rec As System.Windows.Forms.MenuItem
     Friend WithEvents TbMain As System.Windows.Forms.ToolBar
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents tbbFormato As System.Windows.Forms.ToolBarButton
@@ -58,7 +58,7 @@ Partial Public Class frmPrincipal
     Friend WithEvents sbp3 As System.Windows.Forms.StatusBarPanel
     Friend WithEvents sbpfecha As System.Windows.Forms.StatusBarPanel
     Friend WithEvents sbphora As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents Mnu_Rep_Lis As System.Windows.Forms.MenuItem
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmPrincipal))
@@ -66,7 +66,7 @@ Partial Public Class frmPrincipal
         Me.Mnu_Eval = New System.Windows.Forms.MenuItem
         Me.Mnu_Eval_For = New System.Windows.Forms.MenuItem
         Me.Mnu_Eval_In = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.Mnu_Eval_Dig = New System.Windows.Forms.MenuItem
         Me.mnu_Mod_Eval = New System.Windows.Forms.MenuItem
         Me.MenuItem6 = New System.Windows.Forms.MenuItem
         Me.Mnu_Eval_Salir = New System.Windows.Forms.MenuItem
@@ -75,17 +75,17 @@ Partial Public Class frmPrincipal
         Me.Mnu_Con_Re = New System.Windows.Forms.MenuItem
         Me.Mnu_Rep = New System.Windows.Forms.MenuItem
         Me.Mnu_Eval_Re = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
-        Me.MenuItem8 = New System.Windows.Forms.MenuItem
+        Me.Mnu_Rep_Res = New System.Windows.Forms.MenuItem
+        Me.Mnu_Rep_Com = New System.Windows.Forms.MenuItem
+        Me.Mnu_Rep_Lis = New System.Windows.Forms.MenuItem
         Me.Mnu_Her = New System.Windows.Forms.MenuItem
         Me.Mnu_Her_Mt = New System.Windows.Forms.MenuItem
         Me.Mnu_Her_Mt_Es = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
-        Me.MenuItem7 = New System.Windows.Forms.MenuItem
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.Mnu_Her_Env = New System.Windows.Forms.MenuItem
+        Me.Mnu_Her_Rec = New System.Windows.Forms.MenuItem
+        Me.Mnu_Ayu = New System.Windows.Forms.MenuItem
         Me.MenuItem25 = New System.Windows.Forms.MenuItem
-        Me.MenuItem26 = New System.Windows.Forms.MenuItem
+        Me.Mnu_Ayu_Ac = New System.Windows.Forms.MenuItem
         Me.TbMain = New System.Windows.Forms.ToolBar
         Me.tbbFormato = New System.Windows.Forms.ToolBarButton
         Me.tbbGenEval = New System.Windows.Forms.ToolBarButton
@@ -113,13 +113,13 @@ Partial Public Class frmPrincipal
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval, Me.Mnu_Con, Me.Mnu_Rep, Me.Mnu_Her, Me.MenuItem1})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval, Me.Mnu_Con, Me.Mnu_Rep, Me.Mnu_Her, Me.Mnu_Ayu})
         '
         'Mnu_Eval
         '
         Me.Mnu_Eval.Index = 0
         Me.Mnu_Eval.MdiList = True
-        Me.Mnu_Eval.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval_For, Me.Mnu_Eval_In, Me.MenuItem2, Me.mnu_Mod_Eval, Me.MenuItem6, Me.Mnu_Eval_Salir})
+        Me.Mnu_Eval.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval_For, Me.Mnu_Eval_In, Me.Mnu_Eval_Dig, Me.mnu_Mod_Eval, Me.MenuItem6, Me.Mnu_Eval_Salir})
         Me.Mnu_Eval.Text = "&Evaluaciones"
         '
         'Mnu_Eval_For
@@ -132,10 +132,10 @@ Partial Public Class frmPrincipal
         Me.Mnu_Eval_In.Index = 1
         Me.Mnu_Eval_In.Text = "&Nueva Evaluación"
         '
-        'MenuItem2
+        'Mnu_Eval_Dig
         '
-        Me.MenuItem2.Index = 2
-        Me.MenuItem2.Text = "&Digitar Evaluacón"
+        Me.Mnu_Eval_Dig.Index = 2
+        Me.Mnu_Eval_Dig.Text = "&Digitar Evaluacón"
         '
         'mnu_Mod_Eval
         '
@@ -171,7 +171,7 @@ Partial Public Class frmPrincipal
         'Mnu_Rep
         '
         Me.Mnu_Rep.Index = 2
-        Me.Mnu_Rep.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval_Re, Me.MenuItem4, Me.MenuItem3, Me.MenuItem8})
+        Me.Mnu_Rep.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Eval_Re, Me.Mnu_Rep_Res, Me.Mnu_Rep_Com, Me.Mnu_Rep_Lis})
         Me.Mnu_Rep.Text = "&Reportes"
         '
         'Mnu_Eval_Re
@@ -179,25 +179,25 @@ Partial Public Class frmPrincipal
         Me.Mnu_Eval_Re.Index = 0
         Me.Mnu_Eval_Re.Text = "&Generar Resultados de Evaluación"
         '
-        'MenuItem4
+        'Mnu_Rep_Res
         '
-        Me.MenuItem4.Index = 1
-        Me.MenuItem4.Text = "&Resultados Evaluación "
+        Me.Mnu_Rep_Res.Index = 1
+        Me.Mnu_Rep_Res.Text = "&Resultados Evaluación "
         '
-        'MenuItem3
+        'Mnu_Rep_Com
         '
-        Me.MenuItem3.Index = 2
-        Me.MenuItem3.Text = "&Comparación Evaluaciones"
+        Me.Mnu_Rep_Com.Index = 2
+        Me.Mnu_Rep_Com.Text = "&Comparación Evaluaciones"
         '
-        'MenuItem8
+        'Mnu_Rep_Lis
         '
-        Me.MenuItem8.Index = 3
-        Me.MenuItem8.Text = "&Listado de Evaluaciones"
+        Me.Mnu_Rep_Lis.Index = 3
+        Me.Mnu_Rep_Lis.Text = "&Listado de Evaluaciones"
         '
         'Mnu_Her
         '
         Me.Mnu_Her.Index = 3
-        Me.Mnu_Her.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Her_Mt, Me.MenuItem5, Me.MenuItem7})
+        Me.Mnu_Her.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Mnu_Her_Mt, Me.Mnu_Her_Env, Me.Mnu_Her_Rec})
         Me.Mnu_Her.Text = "&Herramientas"
         '
         'Mnu_Her_Mt
@@ -211,31 +211,31 @@ Partial Public Class frmPrincipal
         Me.Mnu_Her_Mt_Es.Index = 0
         Me.Mnu_Her_Mt_Es.Text = "&Usuarios"
         '
-        'MenuItem5
+        'Mnu_Her_Env
         '
-        Me.MenuItem5.Index = 1
-        Me.MenuItem5.Text = "&Enviar Codigos"
+        Me.Mnu_Her_Env.Index = 1
+        Me.Mnu_Her_Env.Text = "&Enviar Codigos"
         '
-        'MenuItem7
+        'Mnu_Her_Rec
         '
-        Me.MenuItem7.Index = 2
-        Me.MenuItem7.Text = "&Recibir Codigos"
+        Me.Mnu_Her_Rec.Index = 2
+        Me.Mnu_Her_Rec.Text = "&Recibir Codigos"
         '
-        'MenuItem1
+        'Mnu_Ayu
         '
-        Me.MenuItem1.Index = 4
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem25, Me.MenuItem26})
-        Me.MenuItem1.Text = "A&yuda"
+        Me.Mnu_Ayu.Index = 4
+        Me.Mnu_Ayu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem25, Me.Mnu_Ayu_Ac})
+        Me.Mnu_Ayu.Text = "A&yuda"
         '
         'MenuItem25
         '
         Me.MenuItem25.Index = 0
         Me.MenuItem25.Text = "-"
         '
-        'MenuItem26
+        'Mnu_Ayu_Ac
         '
-        Me.MenuItem26.Index = 1
-        Me.MenuItem26.Text = "Acerca de ..."
+        Me.Mnu_Ayu_Ac.Index = 1
+        Me.Mnu_Ayu_Ac.Text = "Acerca de ..."
         '
         'TbMain
         '

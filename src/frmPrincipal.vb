@@ -69,10 +69,10 @@ Partial Public Class frmPrincipal
         System.Windows.Forms.Application.Exit()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub Mnu_Eval_Dig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Eval_Dig.Click
         Dim frm As New Form2
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem2.Enabled = False
+        Me.Mnu_Eval_Dig.Enabled = False
     End Sub
 
     Private Sub mnu_Mod_Eval_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_Mod_Eval.Click
@@ -81,16 +81,16 @@ Partial Public Class frmPrincipal
         Me.mnu_Mod_Eval.Enabled = False
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub Mnu_Rep_Res_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Rep_Res.Click
         Dim frm As New EvExt()
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem4.Enabled = False
+        Me.Mnu_Rep_Res.Enabled = False
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub Mnu_Rep_Com_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Rep_Com.Click
         Dim frm As New ComEv()
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem3.Enabled = False
+        Me.Mnu_Rep_Com.Enabled = False
     End Sub
 
     Private Sub Mnu_Con_En_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Con_En.Click
@@ -109,16 +109,16 @@ Partial Public Class frmPrincipal
         Me.Mnu_Con_Re.Enabled = False
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
+    Private Sub Mnu_Her_Rec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Her_Rec.Click
         Dim frm As New GetCodEval
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem7.Enabled = False
+        Me.Mnu_Her_Rec.Enabled = False
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub Mnu_Her_Env_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Her_Env.Click
         Dim frm As New SendCodEval
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem5.Enabled = False
+        Me.Mnu_Her_Env.Enabled = False
     End Sub
 
     Private Sub frmPrincipal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -132,10 +132,10 @@ Partial Public Class frmPrincipal
         Me.Mnu_Her_Mt_Es.Enabled = False
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
+    Private Sub Mnu_Rep_Lis_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Rep_Lis.Click
         Dim frm As New RepEvals
         Me.MostrarHijo(frm, Me)
-        Me.MenuItem8.Enabled = False
+        Me.Mnu_Rep_Lis.Enabled = False
     End Sub
 
     Private Sub TbMain_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles TbMain.ButtonClick
@@ -154,7 +154,7 @@ Partial Public Class frmPrincipal
                 Me.TbMain.Buttons.Item(1).Enabled = False
             Case 2
                 'Digitar Eval
-                Me.MenuItem2_Click(Me.MenuItem2, e)
+                Me.Mnu_Eval_Dig_Click(Me.Mnu_Eval_Dig, e)
                 Me.TbMain.Buttons.Item(2).Enabled = False
             Case 3
                 'Modifcar Eval
@@ -166,11 +166,11 @@ Partial Public Class frmPrincipal
                 Me.TbMain.Buttons.Item(4).Enabled = False
             Case 6
                 'Resultados
-                Me.MenuItem4_Click(Me.Mnu_Eval_In, e)
+                Me.Mnu_Rep_Res_Click(Me.Mnu_Rep_Res, e)
                 Me.TbMain.Buttons.Item(6).Enabled = False
             Case 7
                 'Comparador
-                Me.MenuItem3_Click(Me.MenuItem3, e)
+                Me.Mnu_Rep_Com_Click(Me.Mnu_Rep_Com, e)
                 Me.TbMain.Buttons.Item(7).Enabled = False
             Case 9
                 'Salir
@@ -183,7 +183,7 @@ Partial Public Class frmPrincipal
     ''' Shown modally rather than as an MDI child, so the item stays enabled and can be opened
     ''' again.
     ''' </summary>
-    Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
+    Private Sub Mnu_Ayu_Ac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Ayu_Ac.Click
         Dim fr As New AcercaDe()
         Try
             fr.ShowDialog()

@@ -28,7 +28,7 @@ Public Class EvaluacionTests
     End Sub
 
     Private Function Digitar(ByVal p As frmPrincipal) As Form2
-        p.MenuItem2.PerformClick()
+        p.Mnu_Eval_Dig.PerformClick()
         Return Hijo(Of Form2)(p)
     End Function
 
@@ -51,7 +51,7 @@ Public Class EvaluacionTests
     End Function
 
     Private Function Listado(ByVal p As frmPrincipal) As String
-        p.MenuItem8.PerformClick()
+        p.Mnu_Rep_Lis.PerformClick()
         Dim f As RepEvals = Hijo(Of RepEvals)(p)
         Dim dt As DataTable = CType(f.dgrepor.DataSource, DataTable)
         Dim texto As String = String.Join("|", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Des_Est") & " " & r("Fase") & " " & r("Ano") & "-" & r("Periodo") & " " & r("Director") & " " & r("Estado")))
@@ -60,7 +60,7 @@ Public Class EvaluacionTests
             f.dgrepor.CurrentCell = New DataGridCell(0, col)
         Next
         f.Close()
-        Assert.True(p.MenuItem8.Enabled)
+        Assert.True(p.Mnu_Rep_Lis.Enabled)
         Return texto
     End Function
 
@@ -103,7 +103,7 @@ Public Class EvaluacionTests
             Dim p As frmPrincipal = Principal()
             Nueva(p).Close()
             Dim f As Form2 = Digitar(p)
-            Assert.False(p.MenuItem2.Enabled)
+            Assert.False(p.Mnu_Eval_Dig.Enabled)
             Assert.Equal(5, CType(f.dgcrit.DataSource, DataTable).Rows.Count)
             Responder(f, "M1-1-1", "1", "M1-1-2", "0.5")
             f.btnGuardar.PerformClick()
@@ -126,7 +126,7 @@ Public Class EvaluacionTests
             Assert.Equal("M1-1-1 1 Finalizada Puesto de Salud 1 Cercado|M1-1-2 0.5 Finalizada Puesto de Salud 1 Cercado|M1-2-1 1 Finalizada Puesto de Salud 1 Cercado|M2-1-1 0 Finalizada Puesto de Salud 1 Cercado|M2-1-2 1 Finalizada Puesto de Salud 1 Cercado",
                          Filas("select Cod_Criterio, Respuesta, Estado, Des_TEst, Id_Tipo_Inst, Nom_Dist from Rpta_Evaluacion_Criterio order by 1"))
             f.Close()
-            Assert.True(p.MenuItem2.Enabled)
+            Assert.True(p.Mnu_Eval_Dig.Enabled)
             p.Close()
         End SyncLock
     End Sub
@@ -183,7 +183,7 @@ Public Class EvaluacionTests
             Assert.True(p.Mnu_Eval_Re.Enabled)
 
             ' Now it is in the results report and in Envio.
-            p.MenuItem4.PerformClick()
+            p.Mnu_Rep_Res.PerformClick()
             Assert.Equal(1, Hijo(Of EvExt)(p).cbTipo_Inst.Items.Count)
             p.Mnu_Con_En.PerformClick()
             Assert.Equal(1, Hijo(Of EvalSend)(p).cbTipo_Inst.Items.Count)
@@ -212,7 +212,7 @@ Public Class EvaluacionTests
             Assert.EndsWith("ANA Calculada", Listado(p))
 
             ' Filtered by institution type: the other type has none.
-            p.MenuItem8.PerformClick()
+            p.Mnu_Rep_Lis.PerformClick()
             Dim l As RepEvals = Hijo(Of RepEvals)(p)
             l.cbTipo_Inst.SelectedIndex = 1
             Assert.Equal(0, CType(l.dgrepor.DataSource, DataTable).Rows.Count)

@@ -52,7 +52,7 @@ Public Class ExcelTests
                      "('1001', 'I-1', 'AUT', 2026, 1, 'C2', 'Atencion', 3, 75, 4), ('1002', 'I-1', 'AUT', 2026, 1, 'C1', 'Gestion', 6, 100, 6), " &
                      "('1002', 'I-1', 'AUT', 2026, 1, 'C2', 'Atencion', 1, 25, 4);")
             Dim p As frmPrincipal = Principal()
-            p.MenuItem3.PerformClick()
+            p.Mnu_Rep_Com.PerformClick()
             Dim f As ComEv = Hijo(Of ComEv)(p)
             f.btnGenerar.PerformClick()
             Dim dt As DataTable = f.dgrepor.DataSource
@@ -72,7 +72,7 @@ Public Class ExcelTests
                           "1002|Centro de Salud Dos|7|70|100|25", "1001|Centro de Salud Uno|6|60|50|75"}, filas)
 
             f.Close()
-            Assert.True(p.MenuItem3.Enabled)
+            Assert.True(p.Mnu_Rep_Com.Enabled)
             p.Close()
         End SyncLock
     End Sub
@@ -84,13 +84,13 @@ Public Class ExcelTests
         SyncLock Bloqueo
             NuevaBase(Catalogos())
             Dim p As frmPrincipal = Principal()
-            p.MenuItem3.PerformClick()
+            p.Mnu_Rep_Com.PerformClick()
             Dim f As ComEv = Hijo(Of ComEv)(p)
             f.Button2.Focus()
             f.Button2.PerformClick()
             Application.DoEvents()
             Assert.Equal("No Existe Ninguna Evaluaciòn para Poder Comparar", TodosLosMensajes())
-            Assert.True(p.MenuItem3.Enabled)
+            Assert.True(p.Mnu_Rep_Com.Enabled)
             p.Close()
         End SyncLock
     End Sub

@@ -21,7 +21,7 @@ Public Class ReporteTests
 
     ' Opens Resultados Evaluacion from the menu, picks the phase and lists its evaluations.
     Private Function Listar(ByVal p As frmPrincipal, ByVal fase As String) As EvExt
-        p.MenuItem4.PerformClick()
+        p.Mnu_Rep_Res.PerformClick()
         Dim f As EvExt = Hijo(Of EvExt)(p)
         f.cbfase.SelectedValue = fase
         f.btnGenerar.PerformClick()
