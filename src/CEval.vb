@@ -16,7 +16,7 @@ Public Class CEval
 
     Protected Overrides Sub Devolver(ByVal p As frmPrincipal)
         p.mnu_Mod_Eval.Enabled = True
-        p.TbMain.Buttons(3).Enabled = True
+        p.tbbModif.Enabled = True
     End Sub
 
     ' Una evaluacion finalizada sigue asi, con la Respuesta de todos sus criterios.

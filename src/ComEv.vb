@@ -42,7 +42,7 @@ Public Class ComEv
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             CType(Me.MdiParent, frmPrincipal).Mnu_Rep_Com.Enabled = True
-            CType(MdiParent, frmPrincipal).TbMain.Buttons(7).Enabled = True
+            CType(MdiParent, frmPrincipal).tbbComp.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Comparacion de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

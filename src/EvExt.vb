@@ -61,7 +61,7 @@ Public Class EvExt
 
             CType(Me.MdiParent, frmPrincipal).Mnu_Rep_Res.Enabled = True
 
-            CType(MdiParent, frmPrincipal).TbMain.Buttons(6).Enabled = True
+            CType(MdiParent, frmPrincipal).tbbResulEVal.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Resultados de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -54,7 +54,7 @@ Public Class Fimp
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             DirectCast(Me.MdiParent, frmPrincipal).Mnu_Eval_For.Enabled = True
-            DirectCast(Me.MdiParent, frmPrincipal).TbMain.Buttons(0).Enabled = True
+            DirectCast(Me.MdiParent, frmPrincipal).tbbFormato.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Impresion de Formatos", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

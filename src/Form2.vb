@@ -44,7 +44,7 @@ Public Class Form2
     ''' <summary>Da de nuevo la entrada del menu y el boton que abren esta pantalla.</summary>
     Protected Overridable Sub Devolver(ByVal p As frmPrincipal)
         p.Mnu_Eval_Dig.Enabled = True
-        p.TbMain.Buttons(2).Enabled = True
+        p.tbbDig.Enabled = True
     End Sub
 
     ''' <summary>Estado que Guardar escribe, segun los criterios que no tienen respuesta; "" lo rehusa.</summary>

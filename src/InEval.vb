@@ -44,7 +44,7 @@ Partial Public Class InEval
             ' This assumes the form was opened as an MDI child of frmPrincipal. Without such a
             ' parent, the cast or the member access fails and the error box appears.
             CType(Me.MdiParent, frmPrincipal).Mnu_Eval_In.Enabled = True
-            CType(Me.MdiParent, frmPrincipal).TbMain.Buttons(1).Enabled = True
+            CType(Me.MdiParent, frmPrincipal).tbbGenEval.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & ControlChars.NewLine & ex.Message, "Generacion de Evaluacion", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -147,31 +147,31 @@ Partial Public Class frmPrincipal
                 Me.Mnu_Eval_For_Click(Me.Mnu_Eval_For, e)
                 ' Disabling the button as well as the menu item stops this child form from being
                 ' opened twice, from either place.
-                Me.TbMain.Buttons.Item(0).Enabled = False
+                Me.tbbFormato.Enabled = False
             Case 1
                 'Nueva Evaluacion
                 Me.Mnu_Eval_In_Click(Me.Mnu_Eval_In, e)
-                Me.TbMain.Buttons.Item(1).Enabled = False
+                Me.tbbGenEval.Enabled = False
             Case 2
                 'Digitar Eval
                 Me.Mnu_Eval_Dig_Click(Me.Mnu_Eval_Dig, e)
-                Me.TbMain.Buttons.Item(2).Enabled = False
+                Me.tbbDig.Enabled = False
             Case 3
                 'Modifcar Eval
                 Me.mnu_Mod_Eval_Click(Me.mnu_Mod_Eval, e)
-                Me.TbMain.Buttons.Item(3).Enabled = False
+                Me.tbbModif.Enabled = False
             Case 4
                 'Generar Resultados
                 Me.Mnu_Eval_Re_Click(Me.Mnu_Eval_Re, e)
-                Me.TbMain.Buttons.Item(4).Enabled = False
+                Me.tbbResult.Enabled = False
             Case 6
                 'Resultados
                 Me.Mnu_Rep_Res_Click(Me.Mnu_Rep_Res, e)
-                Me.TbMain.Buttons.Item(6).Enabled = False
+                Me.tbbResulEVal.Enabled = False
             Case 7
                 'Comparador
                 Me.Mnu_Rep_Com_Click(Me.Mnu_Rep_Com, e)
-                Me.TbMain.Buttons.Item(7).Enabled = False
+                Me.tbbComp.Enabled = False
             Case 9
                 'Salir
                 System.Windows.Forms.Application.Exit()

@@ -21,7 +21,7 @@ Public Class frmreport
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             CType(Me.MdiParent, frmPrincipal).Mnu_Eval_Re.Enabled = True
-            CType(Me.MdiParent, frmPrincipal).TbMain.Buttons(4).Enabled = True
+            CType(Me.MdiParent, frmPrincipal).tbbResult.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Generacion de Resultados", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
