@@ -34,7 +34,7 @@ Public Class EvExt
 
     Dim cod_Est1 As String
 
-    Private Sub frmreport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EvExt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim dt As New System.Data.DataTable
             Sql = "Select Distinct id_Tipo_Inst as Codigo,Institucion as Descripcion from Rpta_Evaluaciones_Generadas "
@@ -256,7 +256,7 @@ Public Class EvExt
         Imprimir(True)
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVerPreview.Click
+    Private Sub btnVerPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVerPreview.Click
         Imprimir(False)
     End Sub
 

@@ -102,7 +102,7 @@ Public Class EvalRecib
         End Try
     End Sub
   
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportar.Click
+    Private Sub btnExportar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportar.Click
         Dim f As Form
         Dim frml As frmload
         Try

@@ -32,7 +32,7 @@ Public Class EvalSend
     ''' Fills the institution type combo from the evaluations already generated. When there are
     ''' none, there is nothing to send, so the combo and the grid are disabled.
     ''' </summary>
-    Private Sub frm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EvalSend_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim dt As New DataTable
             Sql = "Select Distinct id_Tipo_Inst as Codigo,Institucion as Descripcion" & _
@@ -98,7 +98,7 @@ Public Class EvalSend
         General.AutoCompleteCombo_Leave(cbTipo_Inst)
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportar.Click
+    Private Sub btnExportar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportar.Click
 
         Try
             Dim ds As New DataSet("Evaluaciones")

@@ -12,7 +12,7 @@ Partial Public Class InEval
 
     Dim Sql, Msg As String
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub InEval_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Clearing runs before the fills, so the placeholders show until data arrives.
             ' Directorate, facility and period lists are filled later by the selections they
@@ -299,7 +299,7 @@ Partial Public Class InEval
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerar.Click
+    Private Sub btnGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerar.Click
         Try
             ' Only the two text fields are checked here. The selections are not validated before
             ' Generar runs.
