@@ -15,7 +15,7 @@ Partial Class ComEv
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents btnexportar As System.Windows.Forms.Button
     Friend WithEvents dgrepor As System.Windows.Forms.DataGrid
     Friend WithEvents btnGenerar As System.Windows.Forms.Button
@@ -34,7 +34,7 @@ Partial Class ComEv
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnCerrar = New System.Windows.Forms.Button
         Me.btnexportar = New System.Windows.Forms.Button
         Me.dgrepor = New System.Windows.Forms.DataGrid
         Me.btnGenerar = New System.Windows.Forms.Button
@@ -51,18 +51,18 @@ Partial Class ComEv
         CType(Me.dgrepor, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'Button2
+        'btnCerrar
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.BackColor = System.Drawing.Color.LightSlateGray
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.AliceBlue
-        Me.Button2.Location = New System.Drawing.Point(775, 487)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(96, 46)
-        Me.Button2.TabIndex = 9
-        Me.Button2.Text = "&Cerrar"
+        Me.btnCerrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCerrar.BackColor = System.Drawing.Color.LightSlateGray
+        Me.btnCerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCerrar.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCerrar.ForeColor = System.Drawing.Color.AliceBlue
+        Me.btnCerrar.Location = New System.Drawing.Point(775, 487)
+        Me.btnCerrar.Name = "btnCerrar"
+        Me.btnCerrar.Size = New System.Drawing.Size(96, 46)
+        Me.btnCerrar.TabIndex = 9
+        Me.btnCerrar.Text = "&Cerrar"
         '
         'btnexportar
         '
@@ -246,7 +246,7 @@ Partial Class ComEv
         Me.Controls.Add(Me.btnGenerar)
         Me.Controls.Add(Me.dgrepor)
         Me.Controls.Add(Me.btnexportar)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnCerrar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Name = "ComEv"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

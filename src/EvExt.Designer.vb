@@ -15,7 +15,7 @@ Partial Class EvExt
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents dgrepor As System.Windows.Forms.DataGrid
     Friend WithEvents btnGenerar As System.Windows.Forms.Button
     Friend WithEvents cbfase As System.Windows.Forms.ComboBox
@@ -47,7 +47,7 @@ Partial Class EvExt
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.btnVerPreview = New System.Windows.Forms.Button
         Me.btnImprimir = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnCerrar = New System.Windows.Forms.Button
         Me.dgrepor = New System.Windows.Forms.DataGrid
         Me.btnGenerar = New System.Windows.Forms.Button
         Me.cbfase = New System.Windows.Forms.ComboBox
@@ -110,21 +110,21 @@ Partial Class EvExt
         Me.btnImprimir.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.ToolTip1.SetToolTip(Me.btnImprimir, "Imprimir Evaluación")
         '
-        'Button2
+        'btnCerrar
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.BackColor = System.Drawing.Color.LightSlateGray
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.White
-        Me.Button2.Image = CType(resources.GetObject("Button2.Image"), System.Drawing.Image)
-        Me.Button2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button2.Location = New System.Drawing.Point(775, 487)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(96, 46)
-        Me.Button2.TabIndex = 61
-        Me.Button2.Text = "Cerrar"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCerrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCerrar.BackColor = System.Drawing.Color.LightSlateGray
+        Me.btnCerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCerrar.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCerrar.ForeColor = System.Drawing.Color.White
+        Me.btnCerrar.Image = CType(resources.GetObject("btnCerrar.Image"), System.Drawing.Image)
+        Me.btnCerrar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCerrar.Location = New System.Drawing.Point(775, 487)
+        Me.btnCerrar.Name = "btnCerrar"
+        Me.btnCerrar.Size = New System.Drawing.Size(96, 46)
+        Me.btnCerrar.TabIndex = 61
+        Me.btnCerrar.Text = "Cerrar"
+        Me.btnCerrar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'dgrepor
         '
@@ -396,7 +396,7 @@ Partial Class EvExt
         Me.Controls.Add(Me.btnGenerar)
         Me.Controls.Add(Me.dgrepor)
         Me.Controls.Add(Me.btnVerPreview)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnCerrar)
         Me.Controls.Add(Me.cbperi)
         Me.Controls.Add(Me.cbano)
         Me.Controls.Add(Me.Label8)

@@ -20,7 +20,7 @@ Partial Class EvalRecib
     'Do not modify it using the code editor.
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents btnExportar As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents dgrepor As System.Windows.Forms.DataGrid
     Friend WithEvents OFD As System.Windows.Forms.OpenFileDialog
     Friend WithEvents GB As System.Windows.Forms.GroupBox
@@ -37,7 +37,7 @@ Partial Class EvalRecib
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(EvalRecib))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.btnExportar = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnCerrar = New System.Windows.Forms.Button
         Me.dgrepor = New System.Windows.Forms.DataGrid
         Me.OFD = New System.Windows.Forms.OpenFileDialog
         Me.GB = New System.Windows.Forms.GroupBox
@@ -72,21 +72,21 @@ Partial Class EvalRecib
         Me.btnExportar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.ToolTip1.SetToolTip(Me.btnExportar, "Genera los Resultados")
         '
-        'Button2
+        'btnCerrar
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.BackColor = System.Drawing.Color.LightSlateGray
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.White
-        Me.Button2.Image = CType(resources.GetObject("Button2.Image"), System.Drawing.Image)
-        Me.Button2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button2.Location = New System.Drawing.Point(646, 414)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(80, 46)
-        Me.Button2.TabIndex = 61
-        Me.Button2.Text = "Cerrar"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCerrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCerrar.BackColor = System.Drawing.Color.LightSlateGray
+        Me.btnCerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCerrar.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCerrar.ForeColor = System.Drawing.Color.White
+        Me.btnCerrar.Image = CType(resources.GetObject("btnCerrar.Image"), System.Drawing.Image)
+        Me.btnCerrar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCerrar.Location = New System.Drawing.Point(646, 414)
+        Me.btnCerrar.Name = "btnCerrar"
+        Me.btnCerrar.Size = New System.Drawing.Size(80, 46)
+        Me.btnCerrar.TabIndex = 61
+        Me.btnCerrar.Text = "Cerrar"
+        Me.btnCerrar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'dgrepor
         '
@@ -227,7 +227,7 @@ Partial Class EvalRecib
         Me.Controls.Add(Me.GB)
         Me.Controls.Add(Me.dgrepor)
         Me.Controls.Add(Me.btnExportar)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnCerrar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Name = "EvalRecib"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -4,7 +4,7 @@ Partial Class EvalSend
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents btnGenerar As System.Windows.Forms.Button
     Friend WithEvents btnExportar As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents dgrepor As System.Windows.Forms.DataGrid
     Friend WithEvents cbTipo_Inst As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -40,7 +40,7 @@ Partial Class EvalSend
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.btnExportar = New System.Windows.Forms.Button
         Me.btnGenerar = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnCerrar = New System.Windows.Forms.Button
         Me.dgrepor = New System.Windows.Forms.DataGrid
         Me.cbTipo_Inst = New System.Windows.Forms.ComboBox
         Me.Label3 = New System.Windows.Forms.Label
@@ -90,21 +90,21 @@ Partial Class EvalSend
         Me.btnGenerar.Text = "&Generar"
         Me.btnGenerar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'Button2
+        'btnCerrar
         '
-        Me.Button2.Anchor = (System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right)
-        Me.Button2.BackColor = System.Drawing.Color.LightSlateGray
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.White
-        Me.Button2.Image = CType(resources.GetObject("Button2.Image"), System.Drawing.Image)
-        Me.Button2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button2.Location = New System.Drawing.Point(775, 480)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(96, 53)
-        Me.Button2.TabIndex = 61
-        Me.Button2.Text = "Cerrar"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCerrar.Anchor = (System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right)
+        Me.btnCerrar.BackColor = System.Drawing.Color.LightSlateGray
+        Me.btnCerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCerrar.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCerrar.ForeColor = System.Drawing.Color.White
+        Me.btnCerrar.Image = CType(resources.GetObject("btnCerrar.Image"), System.Drawing.Image)
+        Me.btnCerrar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCerrar.Location = New System.Drawing.Point(775, 480)
+        Me.btnCerrar.Name = "btnCerrar"
+        Me.btnCerrar.Size = New System.Drawing.Size(96, 53)
+        Me.btnCerrar.TabIndex = 61
+        Me.btnCerrar.Text = "Cerrar"
+        Me.btnCerrar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'dgrepor
         '
@@ -262,7 +262,7 @@ Partial Class EvalSend
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.dgrepor)
         Me.Controls.Add(Me.btnExportar)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnCerrar)
         Me.Controls.Add(Me.btnGenerar)
         Me.Controls.Add(Me.PictureBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D

@@ -139,7 +139,7 @@ Public Class EvalSend
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub btnCerrar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCerrar.Click
         Me.Close()
     End Sub
 

@@ -21,7 +21,7 @@ Partial Class Fimp
     Friend WithEvents btnGenerar As System.Windows.Forms.Button
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents cbtipo As System.Windows.Forms.ComboBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents dt1 As System.Windows.Forms.DataGrid
     Friend WithEvents btnexportar As System.Windows.Forms.Button
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
@@ -35,7 +35,7 @@ Partial Class Fimp
         Me.btnGenerar = New System.Windows.Forms.Button
         Me.Label11 = New System.Windows.Forms.Label
         Me.cbtipo = New System.Windows.Forms.ComboBox
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnCerrar = New System.Windows.Forms.Button
         Me.btnexportar = New System.Windows.Forms.Button
         Me.dt1 = New System.Windows.Forms.DataGrid
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
@@ -96,21 +96,21 @@ Partial Class Fimp
         Me.cbtipo.TabIndex = 50
         Me.cbtipo.ValueMember = "Codigo"
         '
-        'Button2
+        'btnCerrar
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.BackColor = System.Drawing.Color.LightSlateGray
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.ForeColor = System.Drawing.Color.AliceBlue
-        Me.Button2.Image = CType(resources.GetObject("Button2.Image"), System.Drawing.Image)
-        Me.Button2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Button2.Location = New System.Drawing.Point(756, 489)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(115, 46)
-        Me.Button2.TabIndex = 44
-        Me.Button2.Text = "&Cerrar"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCerrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCerrar.BackColor = System.Drawing.Color.LightSlateGray
+        Me.btnCerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCerrar.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCerrar.ForeColor = System.Drawing.Color.AliceBlue
+        Me.btnCerrar.Image = CType(resources.GetObject("btnCerrar.Image"), System.Drawing.Image)
+        Me.btnCerrar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCerrar.Location = New System.Drawing.Point(756, 489)
+        Me.btnCerrar.Name = "btnCerrar"
+        Me.btnCerrar.Size = New System.Drawing.Size(115, 46)
+        Me.btnCerrar.TabIndex = 44
+        Me.btnCerrar.Text = "&Cerrar"
+        Me.btnCerrar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'btnexportar
         '
@@ -229,7 +229,7 @@ Partial Class Fimp
         Me.Controls.Add(Me.btnGenerar)
         Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.cbtipo)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnCerrar)
         Me.Controls.Add(Me.btnexportar)
         Me.Controls.Add(Me.dt1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
