@@ -1,5 +1,5 @@
 Partial Public Class CEval
-    Inherits Form2
+    Inherits DigEval
 
     'NOTA: el Diseñador de Windows Forms requiere el siguiente procedimiento
     'Puede modificarse utilizando el Diseñador de Windows Forms.  

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Modificar Evaluacion Finalizada: la pantalla de Form2 sobre las evaluaciones 'Finalizada' de
+''' Modificar Evaluacion Finalizada: la pantalla de DigEval sobre las evaluaciones 'Finalizada' de
 ''' Rpta_Evaluacion_Criterio. Guardar cambia sus respuestas y la deja 'Finalizada'.
 ''' </summary>
 Public Class CEval

@@ -70,7 +70,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub Mnu_Eval_Dig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Eval_Dig.Click
-        Dim frm As New Form2
+        Dim frm As New DigEval
         Me.MostrarHijo(frm, Me)
         Me.Mnu_Eval_Dig.Enabled = False
     End Sub

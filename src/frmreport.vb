@@ -29,7 +29,7 @@ Public Class frmreport
 
     Private Sub Listar()
         Try
-            Dim dt As DataTable = Form2.Evaluaciones("Rpta_Evaluacion_Criterio where Estado='Finalizada'")
+            Dim dt As DataTable = DigEval.Evaluaciones("Rpta_Evaluacion_Criterio where Estado='Finalizada'")
             cbeval.DataSource = Nothing
             If dt.Rows.Count > 0 Then
                 General.LLenarCombos(cbeval, dt)
@@ -84,13 +84,13 @@ Public Class frmreport
                 If Grupo = "Categoria" Then ColMax = ", Maximo" : ValMax = ", Count(Cod_Criterio)"
                 Sql = "Insert into Rpta_Evaluacion_" & Grupo & " (Cod_Estable, Tipo_Est, Id_Fase, Ano, Periodo, Cod_" & Grupo & ", " & Grupo & ", Resultado, Porcentaje" & ColMax & ")" & _
                       " Select Cod_Estable, Tipo_Est, Id_fase, Ano, Periodo, Cod_" & Grupo & ", " & Grupo & ", Sum(Respuesta), Sum(Respuesta) * 100 / Count(Cod_Criterio)" & ValMax & _
-                      " from Rpta_Evaluacion_Criterio where " & Form2.Llave & _
+                      " from Rpta_Evaluacion_Criterio where " & DigEval.Llave & _
                       " group by Cod_Estable, Tipo_Est, Id_fase, Ano, Periodo, Cod_" & Grupo & ", " & Grupo
-                Form2.Comando(Sql, dbTrans, eval).ExecuteNonQuery()
+                DigEval.Comando(Sql, dbTrans, eval).ExecuteNonQuery()
                 Application.DoEvents()
             Next
-            Sql = "Update Rpta_Evaluacion_Criterio set Estado=? where " & Form2.Llave
-            Form2.Comando(Sql, dbTrans, eval, "Calculada").ExecuteNonQuery()
+            Sql = "Update Rpta_Evaluacion_Criterio set Estado=? where " & DigEval.Llave
+            DigEval.Comando(Sql, dbTrans, eval, "Calculada").ExecuteNonQuery()
             dbTrans.Commit()
             Msg = "Yes"
         Catch ex As OleDb.OleDbException

@@ -1,7 +1,7 @@
 Imports System.Globalization
 
 ''' <summary>
-''' El camino de una evaluacion por las pantallas: Nueva, Digitar (Form2), Modificar (CEval),
+''' El camino de una evaluacion por las pantallas: Nueva, Digitar (DigEval), Modificar (CEval),
 ''' Generar Resultados (frmreport) y el Listado (RepEvals).
 ''' </summary>
 Public Class EvaluacionTests
@@ -20,22 +20,22 @@ Public Class EvaluacionTests
     End Function
 
     ' Escribe en la grilla las respuestas dadas como pares codigo de criterio, puntos.
-    Private Sub Responder(ByVal f As Form2, ByVal ParamArray pares() As String)
+    Private Sub Responder(ByVal f As DigEval, ByVal ParamArray pares() As String)
         Dim dt As DataTable = CType(f.dgcrit.DataSource, DataTable)
         For i As Integer = 0 To pares.Length - 1 Step 2
             dt.Select("Cod_Criterio='" & pares(i) & "'")(0)("Respuesta") = pares(i + 1)
         Next
     End Sub
 
-    Private Function Digitar(ByVal p As frmPrincipal) As Form2
+    Private Function Digitar(ByVal p As frmPrincipal) As DigEval
         p.Mnu_Eval_Dig.PerformClick()
-        Return Hijo(Of Form2)(p)
+        Return Hijo(Of DigEval)(p)
     End Function
 
     ' Una evaluacion generada, digitada entera y finalizada.
     Private Sub Finalizada(ByVal p As frmPrincipal)
         Nueva(p).Close()
-        Dim f As Form2 = Digitar(p)
+        Dim f As DigEval = Digitar(p)
         Responder(f, "M1-1-1", "1", "M1-1-2", "0.5", "M1-2-1", "1", "M2-1-1", "0", "M2-1-2", "1")
         f.btnFinalizar.PerformClick()
         f.Close()
@@ -102,7 +102,7 @@ Public Class EvaluacionTests
             NuevaBase(Catalogos())
             Dim p As frmPrincipal = Principal()
             Nueva(p).Close()
-            Dim f As Form2 = Digitar(p)
+            Dim f As DigEval = Digitar(p)
             Assert.False(p.Mnu_Eval_Dig.Enabled)
             Assert.Equal(5, CType(f.dgcrit.DataSource, DataTable).Rows.Count)
             Responder(f, "M1-1-1", "1", "M1-1-2", "0.5")
@@ -137,7 +137,7 @@ Public Class EvaluacionTests
             NuevaBase(Catalogos())
             Dim p As frmPrincipal = Principal()
             Nueva(p).Close()
-            Dim f As Form2 = Digitar(p)
+            Dim f As DigEval = Digitar(p)
             Responder(f, "M1-1-1", "1", "M1-1-2", "1", "M1-2-1", "1", "M2-1-1", "1")
             f.btnFinalizar.PerformClick()
             Assert.StartsWith("Debe completar la Respuesta de todos los criterios", Mensajes.Last())
@@ -198,7 +198,7 @@ Public Class EvaluacionTests
             Dim p As frmPrincipal = Principal()
             Nueva(p).Close()
             Assert.Equal("1001-Centro de Salud Uno Autoevaluacion 2026-2 ANA Generada", Listado(p))
-            Dim f As Form2 = Digitar(p)
+            Dim f As DigEval = Digitar(p)
             Responder(f, "M1-1-1", "1")
             f.btnGuardar.PerformClick()
             Assert.EndsWith(" No Finalizada", Listado(p))

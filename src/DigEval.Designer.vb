@@ -1,4 +1,4 @@
-Partial Public Class Form2
+Partial Public Class DigEval
     Inherits System.Windows.Forms.Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
@@ -140,7 +140,7 @@ Partial Public Class Form2
         Me.btnCerrar.TabIndex = 5
         Me.btnCerrar.Text = "&Cerrar"
         '
-        'Form2
+        'DigEval
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 15)
         Me.BackColor = System.Drawing.Color.LightSlateGray
@@ -153,7 +153,7 @@ Partial Public Class Form2
         Me.Controls.Add(Me.btnFinalizar)
         Me.Controls.Add(Me.btnCerrar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
-        Me.Name = "Form2"
+        Me.Name = "DigEval"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Digitar Evaluación"
         CType(Me.dgcrit, System.ComponentModel.ISupportInitialize).EndInit()

@@ -6,7 +6,7 @@ Imports Acreditacion.KnowDotNet.KDNGrid
 ''' 'Finalizada Temp'; Finalizar pasa sus filas a Rpta_Evaluacion_Criterio como 'Finalizada'.
 ''' CEval hereda esta pantalla para cambiar las respuestas de las evaluaciones finalizadas.
 ''' </summary>
-Public Class Form2
+Public Class DigEval
 
     Public Sub New()
         MyBase.New()
@@ -29,7 +29,7 @@ Public Class Form2
     Dim Sql, Msg As String
     Dim dat As New DataTable
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DigEval_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Listar()
     End Sub
 
