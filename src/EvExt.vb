@@ -458,9 +458,9 @@ Public Class EvExt
 
                     Select Case cad
                         Case "ext"
-                            ImpimirEValExt()
+                            ImprimirEvalExt()
                         Case "aut", "epa"
-                            ImpimirEVal()
+                            ImprimirEval()
                     End Select
                 End If
 
@@ -477,7 +477,7 @@ Public Class EvExt
         End Try
     End Sub
     'Mostrar y Imprimir las evaluaciones realizadas por el Evaluador
-    Private Sub ImpimirEVal()
+    Private Sub ImprimirEval()
         Try
             Call InicioImpEval()
             AddHandler Rep.Titulos, AddressOf TitulosImpEval
@@ -505,7 +505,7 @@ Public Class EvExt
 
     End Sub
     'Mostrar y Imprimir Evaluaciones Externas
-    Private Sub ImpimirEValExt()
+    Private Sub ImprimirEvalExt()
         Try
             Call InicioImpEval()
             If dtg.Rows.Count >= 2 Then

@@ -343,16 +343,16 @@ Public Class Fimp
             oBook.Save()
         Finally
             If Not oBook Is Nothing Then
-                EiminaReferencias(oSheet)
-                EiminaReferencias(oSheets)
+                EliminaReferencias(oSheet)
+                EliminaReferencias(oSheets)
                 Dim wb As Excel.Workbook
                 For Each wb In oApp.Workbooks
                     wb.Close(False)
                 Next
-                EiminaReferencias(oBook)
+                EliminaReferencias(oBook)
             End If
             oApp.Quit()
-            EiminaReferencias(oApp)
+            EliminaReferencias(oApp)
         End Try
         System.GC.Collect()
 

@@ -298,7 +298,7 @@ Module General
         App.Visible = True
     End Sub
 
-    Public Sub EiminaReferencias(ByRef Referencias As Object)
+    Public Sub EliminaReferencias(ByRef Referencias As Object)
         Try
             While True
                 ' ReleaseComObject returns the remaining reference count, so the loop repeats
