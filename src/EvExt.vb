@@ -301,62 +301,62 @@ Public Class EvExt
         CGrid.ClearTableStyles(dgrepor)
         Dim dt As DataTable = CType(dgrepor.DataSource, DataTable)
 
-        Dim kdntsAuditoria As DataGridTableStyle = CGrid.GetTableStyle(dt)
-        kdntsAuditoria.AlternatingBackColor = Color.LightGreen
-        kdntsAuditoria.BackColor = Color.White
-        kdntsAuditoria.PreferredRowHeight = 30
+        Dim kdntsEvaluaciones As DataGridTableStyle = CGrid.GetTableStyle(dt)
+        kdntsEvaluaciones.AlternatingBackColor = Color.LightGreen
+        kdntsEvaluaciones.BackColor = Color.White
+        kdntsEvaluaciones.PreferredRowHeight = 30
 
         Dim txtfecha As New CGridTextBoxStyle("datesave", 70, HorizontalAlignment.Center, True, "Digitada", String.Empty, "")
         txtfecha.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtfecha)
+        CGrid.AddColumn(kdntsEvaluaciones, txtfecha)
 
         Dim txtcodest As New CGridTextBoxStyle("Cod_Estable", 60, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
         txtcodest.TextBox.HideSelection = True
         txtcodest.TextBox.Visible = False
-        CGrid.AddColumn(kdntsAuditoria, txtcodest)
+        CGrid.AddColumn(kdntsEvaluaciones, txtcodest)
 
         Dim txtdes_est As New CGridTextBoxStyle("Des_Est", 100, HorizontalAlignment.Left, True, "Establecimiento", String.Empty, "")
         txtdes_est.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtdes_est)
+        CGrid.AddColumn(kdntsEvaluaciones, txtdes_est)
 
         Dim txttipoest As New CGridTextBoxStyle("Tipo_Est", 60, HorizontalAlignment.Center, True, "Tipo", String.Empty, "")
         txttipoest.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txttipoest)
+        CGrid.AddColumn(kdntsEvaluaciones, txttipoest)
 
         Dim txtidfase As New CGridTextBoxStyle("Id_Fase", 60, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
         txtidfase.TextBox.HideSelection = True
         txtidfase.TextBox.Visible = False
-        CGrid.AddColumn(kdntsAuditoria, txtidfase)
+        CGrid.AddColumn(kdntsEvaluaciones, txtidfase)
 
         Dim txtfase As New CGridTextBoxStyle("Fase", 110, HorizontalAlignment.Center, True, "Fase", String.Empty, "")
         txtfase.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtfase)
+        CGrid.AddColumn(kdntsEvaluaciones, txtfase)
 
         Dim txtano As New CGridTextBoxStyle("Ano", 50, HorizontalAlignment.Center, True, "Año", String.Empty, "")
         txtano.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtano)
+        CGrid.AddColumn(kdntsEvaluaciones, txtano)
 
         Dim txtperiodo As New CGridTextBoxStyle("Periodo", 50, HorizontalAlignment.Center, True, "Periodo", String.Empty, "")
         txtperiodo.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtperiodo)
+        CGrid.AddColumn(kdntsEvaluaciones, txtperiodo)
 
         Dim txtfechinic As New CGridTextBoxStyle("FechaInic", 70, HorizontalAlignment.Center, True, "Fecha Inicio", String.Empty, "")
         txtfechinic.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtfechinic)
+        CGrid.AddColumn(kdntsEvaluaciones, txtfechinic)
 
         Dim txtfechfin As New CGridTextBoxStyle("FechaFin", 70, HorizontalAlignment.Center, True, "Fecha Final", String.Empty, "")
         txtfechfin.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtfechfin)
+        CGrid.AddColumn(kdntsEvaluaciones, txtfechfin)
 
         Dim txtEvLider As New CGridTextBoxStyle("Director", 150, HorizontalAlignment.Left, True, "Evaluador Lider", String.Empty, "")
         txtEvLider.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtEvLider)
+        CGrid.AddColumn(kdntsEvaluaciones, txtEvLider)
 
         Dim txtrepor As New CGridTextBoxStyle("Elaboro", 150, HorizontalAlignment.Left, True, "Elaboracion de Reportes", String.Empty, "")
         txtrepor.TextBox.HideSelection = True
-        CGrid.AddColumn(kdntsAuditoria, txtrepor)
+        CGrid.AddColumn(kdntsEvaluaciones, txtrepor)
 
-        CGrid.SetGridStyle(dgrepor, dt, kdntsAuditoria)
+        CGrid.SetGridStyle(dgrepor, dt, kdntsEvaluaciones)
         CGrid.DisableAddNew(dgrepor, Me)
     End Sub
 
@@ -625,9 +625,9 @@ Public Class EvExt
 
             t.Fuente("Courier New", 14, FontStyle.Bold)
             If dtg.Rows.Count > 1 And Not Ext Then
-                Dim DiferenciaLen As Integer = Math.Max(Len(Trim(dtg.Rows(0).Item("Des_Est"))), Len(Trim(dtg.Rows(1).Item("Des_Est"))))
+                Dim MayorLen As Integer = Math.Max(Len(Trim(dtg.Rows(0).Item("Des_Est"))), Len(Trim(dtg.Rows(1).Item("Des_Est"))))
                 Variab = General.Estab & Space(255)
-                Variab = Variab.Substring(0, DiferenciaLen)
+                Variab = Variab.Substring(0, MayorLen)
             Else
                 Variab = General.Estab
             End If
@@ -680,7 +680,7 @@ Public Class EvExt
 
             If Pagina = 1 And General.Fse.ToLower = "ext" Then
 
-                Dim FechAux As String = ""
+                Dim Porcaux As String = ""
                 Dim Rptasaux As String = ""
                 Dim lcont As Integer = 0
                 General.FechInic = ""
@@ -692,13 +692,13 @@ Public Class EvExt
                         General.FechInic += (row("FechaInic") & Space(255)).Substring(0, CType(row("fase"), String).Length)
                         General.FechFin += (row("FechaFin") & Space(255)).Substring(0, CType(row("fase"), String).Length)
                         Rptasaux += (Format(dtr.Rows(lcont).Item("Resultado"), "#,###0.00") & Space(255)).Substring(0, CType(row("fase"), String).Length)
-                        FechAux += (Format(dtr.Rows(lcont).Item("Porcentaje"), "#,###0.00") & "%" & Space(255)).Substring(0, CType(row("fase"), String).Length)
+                        Porcaux += (Format(dtr.Rows(lcont).Item("Porcentaje"), "#,###0.00") & "%" & Space(255)).Substring(0, CType(row("fase"), String).Length)
                     Else
                         Fase1 &= (row("fase") & Space(8))
                         General.FechInic += (row("FechaInic") & Space(255)).Substring(0, CType(row("fase"), String).Length) & Space(8)
                         General.FechFin += (row("FechaFin") & Space(255)).Substring(0, CType(row("fase"), String).Length) & Space(8)
                         Rptasaux += (Format(dtr.Rows(lcont).Item("Resultado"), "#,###0.00") & Space(255)).Substring(0, CType(row("fase"), String).Length) & Space(8)
-                        FechAux += (Format(dtr.Rows(lcont).Item("Porcentaje"), "#,###0.00") & "%" & Space(255)).Substring(0, CType(row("fase"), String).Length) & Space(8)
+                        Porcaux += (Format(dtr.Rows(lcont).Item("Porcentaje"), "#,###0.00") & "%" & Space(255)).Substring(0, CType(row("fase"), String).Length) & Space(8)
                     End If
                     lcont = lcont + 1
                 Next
@@ -714,7 +714,7 @@ Public Class EvExt
                 t.Imprimir("Puntaje      : ", True)
                 t.Imprimir(Rptasaux)
                 t.Imprimir("Porcentaje   : ", True)
-                t.Imprimir(FechAux)
+                t.Imprimir(Porcaux)
                 z = dtg.Rows.Count - 1
             Else
                 If General.Fse.ToLower = "ext" Then
