@@ -110,7 +110,7 @@ Public Class ComEv
     ''' </summary>
     Private Sub btnexportar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnexportar.Click
         frm = New frmload
-        fp1 = DirectCast(Me.MdiParent, Form)
+        fp1 = Me.MdiParent
         Try
             frm.Show()
             frm.lbltext.Text = " Exportando Comparacion ..."

@@ -414,16 +414,14 @@ Public Class EvalRecib
             Debug.Write(Sql)
             myTrans.Commit()
         Catch ex As OleDb.OleDbException
-            Dim o As OleDbException = CType(ex, OleDbException)
             myTrans.Rollback()
             ' Nothing was saved, so the caller shows no confirmation.
             MSG = ""
-            MessageBox.Show("Error general en la base de datos: " & vbCrLf & o.Message, "Error Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Error general en la base de datos: " & vbCrLf & ex.Message, "Error Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As DBConcurrencyException
-            Dim o As DBConcurrencyException = CType(ex, DBConcurrencyException)
             myTrans.Rollback()
             MSG = ""
-            MessageBox.Show("Lo siento, los datos fueron actualizados por otro usuario: " & vbCrLf & o.Message, "Error Concurrencia", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Lo siento, los datos fueron actualizados por otro usuario: " & vbCrLf & ex.Message, "Error Concurrencia", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             MSG = ""
             MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

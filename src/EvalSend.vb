@@ -182,12 +182,9 @@ Public Class EvalSend
     Private Sub rbTodos_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbTodos.CheckedChanged
         Try
             Dim x As Integer
-            Dim Dr As DataRow
             If dat.Rows.Count > 0 Then
                 For x = 0 To dat.Rows.Count - 1
-                    Dr = dat.Rows(x)
-                    Dr("Selec") = "Y"
-                    Dr = Nothing
+                    dat.Rows(x)("Selec") = "Y"
                 Next
             End If
 
@@ -199,12 +196,9 @@ Public Class EvalSend
     Private Sub rbdes_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbdes.CheckedChanged
         Try
             Dim x As Integer
-            Dim Dr As DataRow
             If dat.Rows.Count > 0 Then
                 For x = 0 To dat.Rows.Count - 1
-                    Dr = dat.Rows(x)
-                    Dr("Selec") = "N"
-                    Dr = Nothing
+                    dat.Rows(x)("Selec") = "N"
                 Next
             End If
         Catch ex As Exception
@@ -320,7 +314,6 @@ Public Class EvalSend
     Private Function AlmacTab(ByVal Cad As String) As DataSet
         Try
             Dim dt, dtp, dtm, dts, dtp2, dtc As New DataTable
-            Dim dttemp As DataTable
             Dim x As Integer
             Dim Dr As DataRow
             Dim ds As New DataSet("Evaluaciones")
@@ -348,11 +341,11 @@ Public Class EvalSend
             Debug.Write(vbCrLf & dtp.Rows.Count.ToString)
             For Each dro As DataRow In dat.Rows
                 If dro("Selec") = "Y" Then
-                    cod_est = CType(dro("Cod_Estable"), String)
-                    ano = CType(dro("Ano"), Integer)
-                    perio = CType(dro("Periodo"), Integer)
-                    Tipo_Ests = CType(dro("Tipo_Est"), String)
-                    Fse = CType(dro("id_fase"), String)
+                    cod_est = dro("Cod_Estable")
+                    ano = dro("Ano")
+                    perio = dro("Periodo")
+                    Tipo_Ests = dro("Tipo_Est")
+                    Fse = dro("id_fase")
                     ' Ano, periodo, Tipo_Est, Cod_Estable and id_fase together identify one
                     ' evaluation. The same key is used for every child table and for the update in
                     ' ActualEVal. Single quotes in the text values are doubled, while year and
@@ -382,11 +375,11 @@ Public Class EvalSend
             Debug.Write(vbCrLf & dtm.Rows.Count.ToString)
             For Each dro As DataRow In dat.Rows
                 If dro("Selec") = "Y" Then
-                    cod_est = CType(dro("Cod_Estable"), String)
-                    ano = CType(dro("Ano"), Integer)
-                    perio = CType(dro("Periodo"), Integer)
-                    Tipo_Ests = CType(dro("Tipo_Est"), String)
-                    Fse = CType(dro("id_fase"), String)
+                    cod_est = dro("Cod_Estable")
+                    ano = dro("Ano")
+                    perio = dro("Periodo")
+                    Tipo_Ests = dro("Tipo_Est")
+                    Fse = dro("id_fase")
                     Sql = "Select * from Rpta_Macroproceso_Envio where Ano =" & ano & _
                                 " and periodo=" & perio & " and Tipo_Est='" & Replace(Tipo_Ests, "'", "''") & _
                                 "' and Cod_Estable='" & Replace(cod_est, "'", "''") & _
@@ -409,11 +402,11 @@ Public Class EvalSend
             Debug.Write(vbCrLf & dts.Rows.Count.ToString)
             For Each dro As DataRow In dat.Rows
                 If dro("Selec") = "Y" Then
-                    cod_est = CType(dro("Cod_Estable"), String)
-                    ano = CType(dro("Ano"), Integer)
-                    perio = CType(dro("Periodo"), Integer)
-                    Tipo_Ests = CType(dro("Tipo_Est"), String)
-                    Fse = CType(dro("id_fase"), String)
+                    cod_est = dro("Cod_Estable")
+                    ano = dro("Ano")
+                    perio = dro("Periodo")
+                    Tipo_Ests = dro("Tipo_Est")
+                    Fse = dro("id_fase")
                     Sql = "Select * from Rpta_Estandar_Envio where Ano =" & ano & _
                                 " and periodo=" & perio & " and Tipo_Est='" & Replace(Tipo_Ests, "'", "''") & _
                                 "' and Cod_Estable='" & Replace(cod_est, "'", "''") & _
@@ -435,11 +428,11 @@ Public Class EvalSend
             Debug.Write(vbCrLf & dtp2.Rows.Count.ToString)
             For Each dro As DataRow In dat.Rows
                 If dro("Selec") = "Y" Then
-                    cod_est = CType(dro("Cod_Estable"), String)
-                    ano = CType(dro("Ano"), Integer)
-                    perio = CType(dro("Periodo"), Integer)
-                    Tipo_Ests = CType(dro("Tipo_Est"), String)
-                    Fse = CType(dro("id_fase"), String)
+                    cod_est = dro("Cod_Estable")
+                    ano = dro("Ano")
+                    perio = dro("Periodo")
+                    Tipo_Ests = dro("Tipo_Est")
+                    Fse = dro("id_fase")
                     Sql = "Select * from Rpta_Evaluacion_Criterio where Ano =" & ano & _
                                 " and periodo=" & perio & " and Tipo_Est='" & Replace(Tipo_Ests, "'", "''") & _
                                 "' and Cod_Estable='" & Replace(cod_est, "'", "''") & _
@@ -456,9 +449,8 @@ Public Class EvalSend
             dtp2.TableName = "Criterios"
             ' Only empty cells are filled, using the same values ActualEVal writes to the
             ' database. Rows that already have an Estado keep the value read here.
-            dttemp = dtp2
-            For x = 0 To dttemp.Rows.Count - 1
-                Dr = dttemp.Rows(x)
+            For x = 0 To dtp2.Rows.Count - 1
+                Dr = dtp2.Rows(x)
                 If Dr.IsNull("Estado") Then
                     Dr.BeginEdit()
                     Dr("Estado") = "Enviada"
@@ -469,9 +461,7 @@ Public Class EvalSend
                     Dr("Enviado") = Now().ToShortDateString
                     Dr.EndEdit()
                 End If
-                Dr = Nothing
             Next
-            dttemp = Nothing
             ds.Tables.Add(dtp2)
             Return ds
 
@@ -482,14 +472,12 @@ Public Class EvalSend
 
     Private Sub GenerarArchivo(ByVal ds As DataSet, ByVal sfilename As String)
         ' Comprimir takes a list of paths, and here the list holds only the XML file.
-        Dim files(0) As String
-        files.SetValue(sfilename, 0)
+        Dim files() As String = {sfilename}
         Dim frm As New frmload
         frm.Show()
         frm.lbltext.Text = " Generando Archivo de envio..."
         Me.Hide()
-        Dim MI As New Form
-        MI = Me.MdiParent
+        Dim MI As Form = Me.MdiParent
         MI.Enabled = False
         ' Lets the loading form paint before the long synchronous work that follows.
         Application.DoEvents()
@@ -509,7 +497,6 @@ Public Class EvalSend
             frm.Close()
             File.Delete(sfilename)
         End Try
-        MI = Nothing
         MessageBox.Show("Se creo satisfactoriamente el archivo " & vbCrLf & sfilename & ".ERES" & vbCrLf & _
             "Ahora puede Enviar el archivo a su destino corespondiente", "Envio de Resultados de Evaluaciones", MessageBoxButtons.OK, MessageBoxIcon.Information)
         rbTodos.Checked = False
@@ -526,11 +513,11 @@ Public Class EvalSend
         Try
 
             For Each Dr In dt.Rows
-                General.Cod_est = CType(Dr("Cod_Estable"), String)
-                General.ano = CType(Dr("Ano"), Integer)
-                General.perio = CType(Dr("Periodo"), Integer)
-                General.Tipo_Ests = CType(Dr("Tipo_Est"), String)
-                General.Fse = CType(Dr("id_fase"), String)
+                General.Cod_est = Dr("Cod_Estable")
+                General.ano = Dr("Ano")
+                General.perio = Dr("Periodo")
+                General.Tipo_Ests = Dr("Tipo_Est")
+                General.Fse = Dr("id_fase")
                 ' The date is stored as text, in the short date format of the current culture.
                 Sql = "UPDATE Rpta_Evaluacion_Criterio SET Estado ='Enviada',Enviado='" & Now().ToShortDateString & "'" & _
                        "where Ano =?" & _

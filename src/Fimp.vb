@@ -139,7 +139,7 @@ Public Class Fimp
 
                     ' The MDI parent stays disabled while Excel is automated. The Finally block
                     ' enables it again on success and on error.
-                    fp1 = DirectCast(Me.MdiParent, Form)
+                    fp1 = Me.MdiParent
                     fp1.Enabled = False
 
                     Application.DoEvents()

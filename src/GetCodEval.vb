@@ -116,14 +116,11 @@ Public Class GetCodEval
     End Sub
     Private Sub Actualizar(ByVal cad As String, ByRef com As OleDbCommand, ByRef myTrans As OleDbTransaction)
         frm.lbltext.Text = "Actualizando los Codigo..." & vbCrLf & "Tabla " & cad & " ..."
-        Dim ua() As Array
-        Dim c As DataRow
         Dim i As Integer
         Dim f As DataRow
         Dim valores As ArrayList
         Dim v As Object
-        For Each c In DS.Tables(cad).Rows
-            f = c
+        For Each f In DS.Tables(cad).Rows
             valores = New ArrayList
             Sql = "insert into " & cad
             Sql += " values("
@@ -158,7 +155,6 @@ Public Class GetCodEval
             com.Transaction = myTrans
             com.ExecuteNonQuery()
             Application.DoEvents()
-            f = Nothing
         Next
 
     End Sub

@@ -322,17 +322,9 @@ Partial Public Class InEval
     End Sub
 #End Region
 
-    Function Generar()
-        Dim dt As New DataTable
+    Sub Generar()
         Dim dt_eval As New DataTable
         Dim dts As New DataTable
-
-        Dim dre, drs As DataRow
-        Dim Flage, Flagu, Flagr As Boolean
-
-        Flage = False
-        Flagu = False
-        Flagr = False
 
         ' An evaluation is identified by year, period, facility type, facility and phase. The
         ' state is taken from the first distinct row only.
@@ -385,7 +377,7 @@ Partial Public Class InEval
 
         End If
 
-    End Function
+    End Sub
 
 
     Private Sub GenerarEval()
@@ -415,16 +407,13 @@ Partial Public Class InEval
         Sql = "Select * FROM Formato_Final where Id_tEst='" & SqlTexto(Tipo_Ests) & "'"
         dts = General.Consulta(Sql)
 
-        Dim prec As Integer
         ' Zero rows means the loop inserts nothing and the empty transaction still commits.
-        prec = dts.Rows.Count
-        Debug.WriteLine(prec.ToString)
+        Debug.WriteLine(dts.Rows.Count.ToString)
         Dim dr As DataRow
         Dim Id_disaSS, Des_disaSS, Id_RedSS, Des_RedSS, Id_MRedSS, Des_MRedSS, Id_DptoSS, Nom_DptoSS, Id_ProvSS, Nom_provSS, Id_DistSS, Nom_DistSS As String
 
         Sql = "select * from Localizacion_Est Where IdMinsa_Est='" & SqlTexto(cbestab.SelectedValue) & "'"
-        Dim dt As New DataTable
-        dt = General.Consulta(Sql)
+        Dim dt As DataTable = General.Consulta(Sql)
         ' At least one location row must exist for the facility. With none, this throws before the
         ' loading form appears or the parent is disabled, and the click handler reports the error.
         dr = dt.Rows(0)
@@ -454,7 +443,6 @@ Partial Public Class InEval
         f1.lbltext.Text = " Generando Evaluacion..."
         Me.Hide()
 
-        f = New Windows.Forms.Form
         f = Me.MdiParent
         ' The parent menus stay unusable while generating. Both this and the loading form are
         ' undone after the Try, whichever way it ends.

@@ -198,7 +198,6 @@ Public Class MnteUsuarios
         Dim tsData1 As KnowDotNet.KDNGrid.CGridTextBoxStyle
         Dim DTsG As DataTable
         Dim tsG As DataGridTableStyle
-        Dim FmG As Form
         dt1.TableStyles.Clear()
 
         knowdotnet.KDNGrid.CGrid.ClearTableStyles(Dt1)
@@ -220,8 +219,7 @@ Public Class MnteUsuarios
         knowdotnet.KDNGrid.CGrid.AddColumn(tsG, tsData1)
 
         Knowdotnet.KDNGrid.CGrid.SetGridStyle(Dt1, DTsG, tsG)
-        FmG = Me
-        knowdotnet.KDNGrid.CGrid.DisableAddNew(Dt1, FmG)
+        knowdotnet.KDNGrid.CGrid.DisableAddNew(Dt1, Me)
     End Sub
 
 End Class
