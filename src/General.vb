@@ -267,9 +267,9 @@ Module General
             ONumers = Keyascii
         End If
         Select Case Keyascii
-            Case 8
+            Case Keys.Back
                 ONumers = Keyascii
-            Case 13
+            Case Keys.Enter
                 ONumers = Keyascii
         End Select
     End Function
@@ -282,10 +282,10 @@ Module General
         Else
             OLetras = KeyAscii
         End If
-        If KeyAscii = 8 Then
+        If KeyAscii = Keys.Back Then
             OLetras = KeyAscii
         End If
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Enter Then
             OLetras = KeyAscii
         End If
 

@@ -106,7 +106,7 @@ Public Class GetCodEval
     End Sub
     Private Sub Eliminar(ByVal cad As String, ByRef com As OleDbCommand, ByRef myTrans As OleDbTransaction)
         Sql = "delete * from " & cad
-        Debug.Write(Chr(13) & Sql)
+        Debug.Write(vbCr & Sql)
         com = New OleDbCommand(Sql, dbcon)
         ' A command on a connection with a pending transaction must carry that transaction, or
         ' ExecuteNonQuery throws.
@@ -145,7 +145,7 @@ Public Class GetCodEval
                 End If
             Next
             Sql += ")"
-            Debug.Write(Chr(13) & Sql)
+            Debug.Write(vbCr & Sql)
             com = New OleDbCommand(Sql, dbcon)
             ' OleDb parameters bind by position, so they are added in the order their ? marks were
             ' written; null values are written inline and take no parameter.

@@ -167,7 +167,7 @@ Public Class MnteUsuarios
         Dim comm As OleDb.OleDbCommand
 
         Try
-            Debug.Write(Chr(13) + sql)
+            Debug.Write(vbCr + sql)
             comm = New OleDb.OleDbCommand(sql, dbcon)
             comm.Transaction = trans
             For Each valor As Object In valores
