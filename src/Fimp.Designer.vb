@@ -22,7 +22,7 @@ Partial Class Fimp
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents cbtipo As System.Windows.Forms.ComboBox
     Friend WithEvents btnCerrar As System.Windows.Forms.Button
-    Friend WithEvents dt1 As System.Windows.Forms.DataGrid
+    Friend WithEvents dgcrit As System.Windows.Forms.DataGrid
     Friend WithEvents btnexportar As System.Windows.Forms.Button
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
@@ -37,13 +37,13 @@ Partial Class Fimp
         Me.cbtipo = New System.Windows.Forms.ComboBox
         Me.btnCerrar = New System.Windows.Forms.Button
         Me.btnexportar = New System.Windows.Forms.Button
-        Me.dt1 = New System.Windows.Forms.DataGrid
+        Me.dgcrit = New System.Windows.Forms.DataGrid
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
         Me.PictureBox3 = New System.Windows.Forms.PictureBox
         Me.PictureBox4 = New System.Windows.Forms.PictureBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        CType(Me.dt1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgcrit, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'PictureBox1
@@ -128,37 +128,37 @@ Partial Class Fimp
         Me.btnexportar.Text = "&Exportar Formato"
         Me.btnexportar.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'dt1
+        'dgcrit
         '
-        Me.dt1.AlternatingBackColor = System.Drawing.Color.Lavender
-        Me.dt1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.dgcrit.AlternatingBackColor = System.Drawing.Color.Lavender
+        Me.dgcrit.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.dt1.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.BackgroundColor = System.Drawing.Color.LightGray
-        Me.dt1.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.dt1.CaptionBackColor = System.Drawing.Color.LightSteelBlue
-        Me.dt1.CaptionFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.CaptionForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.CaptionText = "Formato Evaluacion"
-        Me.dt1.DataMember = ""
-        Me.dt1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.ForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.GridLineColor = System.Drawing.Color.Gainsboro
-        Me.dt1.GridLineStyle = System.Windows.Forms.DataGridLineStyle.None
-        Me.dt1.HeaderBackColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.HeaderForeColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.LinkColor = System.Drawing.Color.Teal
-        Me.dt1.Location = New System.Drawing.Point(10, 138)
-        Me.dt1.Name = "dt1"
-        Me.dt1.ParentRowsBackColor = System.Drawing.Color.Gainsboro
-        Me.dt1.ParentRowsForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.PreferredRowHeight = 0
-        Me.dt1.SelectionBackColor = System.Drawing.Color.CadetBlue
-        Me.dt1.SelectionForeColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.Size = New System.Drawing.Size(861, 342)
-        Me.dt1.TabIndex = 42
+        Me.dgcrit.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.dgcrit.BackgroundColor = System.Drawing.Color.LightGray
+        Me.dgcrit.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgcrit.CaptionBackColor = System.Drawing.Color.LightSteelBlue
+        Me.dgcrit.CaptionFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgcrit.CaptionForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgcrit.CaptionText = "Formato Evaluacion"
+        Me.dgcrit.DataMember = ""
+        Me.dgcrit.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgcrit.ForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgcrit.GridLineColor = System.Drawing.Color.Gainsboro
+        Me.dgcrit.GridLineStyle = System.Windows.Forms.DataGridLineStyle.None
+        Me.dgcrit.HeaderBackColor = System.Drawing.Color.MidnightBlue
+        Me.dgcrit.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgcrit.HeaderForeColor = System.Drawing.Color.WhiteSmoke
+        Me.dgcrit.LinkColor = System.Drawing.Color.Teal
+        Me.dgcrit.Location = New System.Drawing.Point(10, 138)
+        Me.dgcrit.Name = "dgcrit"
+        Me.dgcrit.ParentRowsBackColor = System.Drawing.Color.Gainsboro
+        Me.dgcrit.ParentRowsForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgcrit.PreferredRowHeight = 0
+        Me.dgcrit.SelectionBackColor = System.Drawing.Color.CadetBlue
+        Me.dgcrit.SelectionForeColor = System.Drawing.Color.WhiteSmoke
+        Me.dgcrit.Size = New System.Drawing.Size(861, 342)
+        Me.dgcrit.TabIndex = 42
         '
         'PictureBox2
         '
@@ -231,13 +231,13 @@ Partial Class Fimp
         Me.Controls.Add(Me.cbtipo)
         Me.Controls.Add(Me.btnCerrar)
         Me.Controls.Add(Me.btnexportar)
-        Me.Controls.Add(Me.dt1)
+        Me.Controls.Add(Me.dgcrit)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Fimp"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Formato de Impresión de Evaluaciones"
-        CType(Me.dt1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgcrit, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub

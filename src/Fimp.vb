@@ -67,11 +67,11 @@ Public Class Fimp
             ' text sort would put "X-10" first.
             Sql &= " order by Cod_Categoria,Cod_Macroproceso,val(mid(Cod_Estandar,InStr(1,Cod_Estandar,'-')+1)) asc,val(mid(Cod_Criterio,InStr(1,Cod_Criterio,'-')+1)) asc"
             dtd = Consulta(Sql)
-            Me.dt1.DataSource = dtd
+            Me.dgcrit.DataSource = dtd
             Debug.Write(Sql)
             FormatearGrid()
-            Me.dt1.CaptionVisible = True
-            Me.dt1.CaptionText = "Total de " & dtd.Rows.Count.ToString & " Criterios para el Tipo de Establecimiento " & cbtipo.SelectedValue
+            Me.dgcrit.CaptionVisible = True
+            Me.dgcrit.CaptionText = "Total de " & dtd.Rows.Count.ToString & " Criterios para el Tipo de Establecimiento " & cbtipo.SelectedValue
             btnexportar.Enabled = True
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Impresion de Formatos", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -80,7 +80,7 @@ Public Class Fimp
 
     ''' <summary>
     ''' Exports the criteria shown in the grid. btnGenerar_Click must run first, because this
-    ''' handler reads dt1.DataSource and also uses dtd through ToExcel.
+    ''' handler reads dgcrit.DataSource and also uses dtd through ToExcel.
     ''' </summary>
     Private Sub btnexportar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnexportar.Click
         Try
@@ -92,7 +92,7 @@ Public Class Fimp
             ' The form is hidden during export. The Finally block always shows it again.
             Me.Hide()
 
-            Dim DtExp As DataTable = Me.dt1.DataSource
+            Dim DtExp As DataTable = Me.dgcrit.DataSource
             'Exportar archivo
             If DtExp.Rows.Count > 0 Then
                 Dim ruta As String = cfgGetValue("configuration/appSettings", _
@@ -179,9 +179,9 @@ Public Class Fimp
 
     Sub FormatearGrid()
 
-        Me.dt1.TableStyles.Clear()
-        KnowDotNet.KDNGrid.CGrid.ClearTableStyles(Me.dt1)
-        Dim dt As DataTable = Me.dt1.DataSource
+        Me.dgcrit.TableStyles.Clear()
+        KnowDotNet.KDNGrid.CGrid.ClearTableStyles(Me.dgcrit)
+        Dim dt As DataTable = Me.dgcrit.DataSource
         Dim tablestyle As DataGridTableStyle = KnowDotNet.KDNGrid.CGrid.GetTableStyle(dt)
         tablestyle.AlternatingBackColor = Color.LightGreen
         tablestyle.BackColor = Color.White
@@ -240,9 +240,9 @@ Public Class Fimp
         respstyle.TextBox.HideSelection = True
         KnowDotNet.KDNGrid.CGrid.AddColumn(tablestyle, respstyle)
 
-        KnowDotNet.KDNGrid.CGrid.SetGridStyle(Me.dt1, dt, tablestyle)
+        KnowDotNet.KDNGrid.CGrid.SetGridStyle(Me.dgcrit, dt, tablestyle)
 
-        KnowDotNet.KDNGrid.CGrid.DisableAddNew(Me.dt1, Me)
+        KnowDotNet.KDNGrid.CGrid.DisableAddNew(Me.dgcrit, Me)
 
     End Sub
 

@@ -12,7 +12,7 @@ Partial Class MnteUsuarios
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents dt1 As System.Windows.Forms.DataGrid
+    Friend WithEvents dgusuarios As System.Windows.Forms.DataGrid
     Friend WithEvents btnCerrar As System.Windows.Forms.Button
     Friend WithEvents lblestab As System.Windows.Forms.Label
     Friend WithEvents btneliminar As System.Windows.Forms.Button
@@ -36,7 +36,7 @@ Partial Class MnteUsuarios
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(MnteUsuarios))
-        Me.dt1 = New System.Windows.Forms.DataGrid()
+        Me.dgusuarios = New System.Windows.Forms.DataGrid()
         Me.btnCerrar = New System.Windows.Forms.Button()
         Me.btnAdicionar = New System.Windows.Forms.Button()
         Me.lblestab = New System.Windows.Forms.Label()
@@ -51,41 +51,41 @@ Partial Class MnteUsuarios
         Me.btnGenerar = New System.Windows.Forms.Button()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.PictureBox3 = New System.Windows.Forms.PictureBox()
-        CType(Me.dt1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgusuarios, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'dt1
+        'dgusuarios
         '
-        Me.dt1.AlternatingBackColor = System.Drawing.Color.Lavender
-        Me.dt1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.dgusuarios.AlternatingBackColor = System.Drawing.Color.Lavender
+        Me.dgusuarios.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        Me.dt1.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.BackgroundColor = System.Drawing.Color.LightGray
-        Me.dt1.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.dt1.CaptionBackColor = System.Drawing.Color.LightSteelBlue
-        Me.dt1.CaptionFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.CaptionForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.CaptionText = "Mantenimiento Usuario"
-        Me.dt1.DataMember = ""
-        Me.dt1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.ForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.GridLineColor = System.Drawing.Color.Gainsboro
-        Me.dt1.GridLineStyle = System.Windows.Forms.DataGridLineStyle.None
-        Me.dt1.HeaderBackColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.dt1.HeaderForeColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.LinkColor = System.Drawing.Color.Teal
-        Me.dt1.Location = New System.Drawing.Point(8, 192)
-        Me.dt1.Name = "dt1"
-        Me.dt1.ParentRowsBackColor = System.Drawing.Color.Gainsboro
-        Me.dt1.ParentRowsForeColor = System.Drawing.Color.MidnightBlue
-        Me.dt1.PreferredRowHeight = 0
-        Me.dt1.SelectionBackColor = System.Drawing.Color.CadetBlue
-        Me.dt1.SelectionForeColor = System.Drawing.Color.WhiteSmoke
-        Me.dt1.Size = New System.Drawing.Size(720, 264)
-        Me.dt1.TabIndex = 51
+        Me.dgusuarios.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.dgusuarios.BackgroundColor = System.Drawing.Color.LightGray
+        Me.dgusuarios.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.dgusuarios.CaptionBackColor = System.Drawing.Color.LightSteelBlue
+        Me.dgusuarios.CaptionFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgusuarios.CaptionForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgusuarios.CaptionText = "Mantenimiento Usuario"
+        Me.dgusuarios.DataMember = ""
+        Me.dgusuarios.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgusuarios.ForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgusuarios.GridLineColor = System.Drawing.Color.Gainsboro
+        Me.dgusuarios.GridLineStyle = System.Windows.Forms.DataGridLineStyle.None
+        Me.dgusuarios.HeaderBackColor = System.Drawing.Color.MidnightBlue
+        Me.dgusuarios.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.dgusuarios.HeaderForeColor = System.Drawing.Color.WhiteSmoke
+        Me.dgusuarios.LinkColor = System.Drawing.Color.Teal
+        Me.dgusuarios.Location = New System.Drawing.Point(8, 192)
+        Me.dgusuarios.Name = "dgusuarios"
+        Me.dgusuarios.ParentRowsBackColor = System.Drawing.Color.Gainsboro
+        Me.dgusuarios.ParentRowsForeColor = System.Drawing.Color.MidnightBlue
+        Me.dgusuarios.PreferredRowHeight = 0
+        Me.dgusuarios.SelectionBackColor = System.Drawing.Color.CadetBlue
+        Me.dgusuarios.SelectionForeColor = System.Drawing.Color.WhiteSmoke
+        Me.dgusuarios.Size = New System.Drawing.Size(720, 264)
+        Me.dgusuarios.TabIndex = 51
         '
         'btnCerrar
         '
@@ -277,13 +277,13 @@ Partial Class MnteUsuarios
         Me.Controls.Add(Me.PictureBox3)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.lblestab)
-        Me.Controls.Add(Me.dt1)
+        Me.Controls.Add(Me.dgusuarios)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.MinimizeBox = False
         Me.Name = "MnteUsuarios"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Mantenimiento de Usuarios"
-        CType(Me.dt1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgusuarios, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)
 

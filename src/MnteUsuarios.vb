@@ -22,13 +22,13 @@ Public Class MnteUsuarios
         End Try
     End Sub
 
-    Private Sub dt1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dt1.MouseUp
+    Private Sub dgusuarios_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgusuarios.MouseUp
         Dim dtd As DataTable
         Try
-            dtd = Me.dt1.DataSource
+            dtd = Me.dgusuarios.DataSource
             If dtd.Rows.Count > 0 Then
-                Me.txtusuario.Text = dt1.Item(dt1.CurrentCell.RowNumber, 1)
-                Id_User = dt1.Item(dt1.CurrentCell.RowNumber, 0)
+                Me.txtusuario.Text = dgusuarios.Item(dgusuarios.CurrentCell.RowNumber, 1)
+                Id_User = dgusuarios.Item(dgusuarios.CurrentCell.RowNumber, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Error:" & vbCrLf & ex.Message, "Mantenimiento de Usuarios", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -55,7 +55,7 @@ Public Class MnteUsuarios
             Me.txtusuario.Enabled = True
             Me.txtClave.Enabled = True
             Me.txtconfirmar.Enabled = True
-            dt1.DataSource = dta
+            dgusuarios.DataSource = dta
 
             FormatearGrid()
 
@@ -73,7 +73,7 @@ Public Class MnteUsuarios
             Clave = Trim(txtClave.Text)
             Confir = Trim(txtconfirmar.Text)
             SwE = False
-            dtc = dt1.DataSource
+            dtc = dgusuarios.DataSource
             If Usuario <> "" And Clave <> "" Then
                 For Each uf In dtc.Rows
                     If Usuario.ToLower = uf!nomuser.ToString.ToLower Then
@@ -133,7 +133,7 @@ Public Class MnteUsuarios
             Usuario = Trim(txtusuario.Text)
             Clave = Trim(txtClave.Text)
             SwE = False
-            dtd = Me.dt1.DataSource
+            dtd = Me.dgusuarios.DataSource
             If dtd.Rows.Count > 1 Then
                 For Each uf In dtd.Rows
                     If Usuario = uf!nomuser And Id_User = uf!iduser Then
@@ -198,10 +198,10 @@ Public Class MnteUsuarios
         Dim tsData1 As KnowDotNet.KDNGrid.CGridTextBoxStyle
         Dim DTsG As DataTable
         Dim tsG As DataGridTableStyle
-        dt1.TableStyles.Clear()
+        dgusuarios.TableStyles.Clear()
 
-        knowdotnet.KDNGrid.CGrid.ClearTableStyles(Dt1)
-        DTsG = dt1.DataSource
+        KnowDotNet.KDNGrid.CGrid.ClearTableStyles(dgusuarios)
+        DTsG = dgusuarios.DataSource
         tsG = KnowDotNet.KDNGrid.CGrid.GetTableStyle(DTsG)
         tsG.AlternatingBackColor = Color.LightGreen
         tsG.BackColor = Color.White
@@ -210,16 +210,16 @@ Public Class MnteUsuarios
                                         HorizontalAlignment.Center, True, _
                                         "Codigo", String.Empty, "")
         tsData.TextBox.HideSelection = True
-        knowdotnet.KDNGrid.CGrid.AddColumn(tsG, tsData)
+        KnowDotNet.KDNGrid.CGrid.AddColumn(tsG, tsData)
 
         tsData1 = New KnowDotNet.KDNGrid.CGridTextBoxStyle("nomuser", 200, _
                                             HorizontalAlignment.Center, True, _
                                             "Usuario", String.Empty, "")
         tsData1.TextBox.HideSelection = True
-        knowdotnet.KDNGrid.CGrid.AddColumn(tsG, tsData1)
+        KnowDotNet.KDNGrid.CGrid.AddColumn(tsG, tsData1)
 
-        Knowdotnet.KDNGrid.CGrid.SetGridStyle(Dt1, DTsG, tsG)
-        knowdotnet.KDNGrid.CGrid.DisableAddNew(Dt1, Me)
+        KnowDotNet.KDNGrid.CGrid.SetGridStyle(dgusuarios, DTsG, tsG)
+        KnowDotNet.KDNGrid.CGrid.DisableAddNew(dgusuarios, Me)
     End Sub
 
 End Class

@@ -14,7 +14,7 @@ Public Class ExcelTests
                 Dim f As Fimp = Hijo(Of Fimp)(p)
                 f.cbtipo.SelectedValue = "I-1"
                 f.btnGenerar.PerformClick()
-                Assert.Equal("Total de 5 Criterios para el Tipo de Establecimiento I-1", f.dt1.CaptionText)
+                Assert.Equal("Total de 5 Criterios para el Tipo de Establecimiento I-1", f.dgcrit.CaptionText)
 
                 Dim plantilla As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Formatos", "Imp_Reg_Eval_Estab.Eval")
                 Respuestas.Enqueue(plantilla)

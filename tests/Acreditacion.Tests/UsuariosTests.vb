@@ -23,7 +23,7 @@ Public Class UsuariosTests
             p.Mnu_Her_Mt_Es.PerformClick()
             Dim f As MnteUsuarios = Hijo(Of MnteUsuarios)(p)
             f.btnGenerar.PerformClick()
-            Assert.Equal("admin", f.dt1(0, 1))
+            Assert.Equal("admin", f.dgusuarios(0, 1))
 
             f.txtusuario.Text = "pepe"
             f.txtClave.Text = "clave1"
@@ -32,8 +32,8 @@ Public Class UsuariosTests
             Dim filas As DataTable = Leer("select iduser, passuser from Usuarios where nomuser='pepe'")
             ' The password is kept only as its hash.
             Assert.DoesNotContain("clave1", CStr(filas.Rows(0)("passuser")))
-            Assert.Equal("pepe", f.dt1(1, 1))
-            Assert.Equal(filas.Rows(0)("iduser"), f.dt1(1, 0))
+            Assert.Equal("pepe", f.dgusuarios(1, 1))
+            Assert.Equal(filas.Rows(0)("iduser"), f.dgusuarios(1, 0))
             Assert.True(Entra("pepe", "clave1"))
 
             f.txtusuario.Text = "pepe"
@@ -45,7 +45,7 @@ Public Class UsuariosTests
             Assert.False(Entra("pepe", "clave1"))
             Mensajes.Clear()
 
-            Clic(f.dt1, 1, 1)
+            Clic(f.dgusuarios, 1, 1)
             Assert.Equal("pepe", f.txtusuario.Text)
             f.btneliminar.PerformClick()
             Assert.Equal(0, Leer("select * from Usuarios where nomuser='pepe'").Rows.Count)
