@@ -18,7 +18,6 @@ Public Class EvExt
     Dim Pagina As Integer = 0
     Dim C As Integer = 0
     Dim M As Integer = 8
-    Dim E As Integer = 0
     Dim sp1, sp2, sp3 As String
     Dim Pie As String
     Dim n1 As Integer = 50

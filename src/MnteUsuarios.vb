@@ -8,8 +8,7 @@ Public Class MnteUsuarios
     End Sub
 
 #End Region
-    Dim dtd As New DataTable
-    Dim Sql, Msg As String
+    Dim Sql As String
     Private Sub Max_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
 
     End Sub
