@@ -233,72 +233,72 @@ Public Class EvalSend
 
         ' The check column writes "N" or "Y" into Selec, and AlmacTab exports only rows whose
         ' Selec is "Y". These values must stay in step.
-        Dim mycampodm As CGridCheckBoxStyle
-        mycampodm = New CGridCheckBoxStyle _
+        Dim cbSelec As CGridCheckBoxStyle
+        cbSelec = New CGridCheckBoxStyle _
             ("Selec", 60, HorizontalAlignment.Center, False, "Select", "", _
              "N", "Y", False, "")
-        AddColumn(ts, mycampodm)
+        AddColumn(ts, cbSelec)
 
-        Dim mycampo01 As CGridTextBoxStyle
-        Dim mycampo02 As CGridTextBoxStyle
-        Dim mycampo1 As CGridTextBoxStyle
-        Dim mycampo2 As CGridTextBoxStyle
+        Dim tbEnviado As CGridTextBoxStyle
+        Dim tbEstado As CGridTextBoxStyle
+        Dim tbDes_Est As CGridTextBoxStyle
+        Dim tbTipo_Est As CGridTextBoxStyle
 
-        Dim mycampo3 As CGridTextBoxStyle
-        Dim mycampo4 As CGridTextBoxStyle
-        Dim mycampo5 As CGridTextBoxStyle
-        Dim mycampo6 As CGridTextBoxStyle
+        Dim tbFase As CGridTextBoxStyle
+        Dim tbAno As CGridTextBoxStyle
+        Dim tbPeriodo As CGridTextBoxStyle
+        Dim tbFechaInic As CGridTextBoxStyle
 
-        Dim mycampo7 As CGridTextBoxStyle
-        Dim mycampo8 As CGridTextBoxStyle
-        Dim mycampo9 As CGridTextBoxStyle
-        Dim mycampo10 As CGridTextBoxStyle
-        Dim mycampo11 As CGridTextBoxStyle
+        Dim tbFechaFin As CGridTextBoxStyle
+        Dim tbDirector As CGridTextBoxStyle
+        Dim tbElaboro As CGridTextBoxStyle
+        Dim tbCod_Estable As CGridTextBoxStyle
+        Dim tbId_Fase As CGridTextBoxStyle
 
-        mycampo02 = New CGridTextBoxStyle("Estado", 70, HorizontalAlignment.Center, True, "Estado", String.Empty, "")
-        mycampo02.TextBox.HideSelection = True
-        AddColumn(ts, mycampo02)
-        mycampo01 = New CGridTextBoxStyle("Enviado", 70, HorizontalAlignment.Center, True, "Enviado ", String.Empty, "")
-        mycampo01.TextBox.HideSelection = True
-        AddColumn(ts, mycampo01)
-        mycampo10 = New CGridTextBoxStyle("Cod_Estable", 70, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
-        mycampo10.TextBox.HideSelection = True
-        mycampo10.TextBox.Visible = False
-        AddColumn(ts, mycampo10)
-
-
-        mycampo1 = New CGridTextBoxStyle("Des_Est", 80, HorizontalAlignment.Left, True, "Establecimiento", String.Empty, "")
-        mycampo1.TextBox.HideSelection = True
-        AddColumn(ts, mycampo1)
-        mycampo2 = New CGridTextBoxStyle("Tipo_Est", 50, HorizontalAlignment.Center, True, "Tipo", String.Empty, "")
-        mycampo2.TextBox.HideSelection = True
-        AddColumn(ts, mycampo2)
-        mycampo11 = New CGridTextBoxStyle("Id_Fase", 50, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
-        mycampo11.TextBox.Visible = False
-        AddColumn(ts, mycampo11)
-        mycampo3 = New CGridTextBoxStyle("Fase", 100, HorizontalAlignment.Center, True, "Fase", String.Empty, "")
-        mycampo3.TextBox.HideSelection = True
-        AddColumn(ts, mycampo3)
-        mycampo4 = New CGridTextBoxStyle("Ano", 40, HorizontalAlignment.Center, True, "Año", String.Empty, "")
-        mycampo4.TextBox.HideSelection = True
-        AddColumn(ts, mycampo4)
-        mycampo5 = New CGridTextBoxStyle("Periodo", 50, HorizontalAlignment.Center, True, "Periodo", String.Empty, "")
-        mycampo5.TextBox.HideSelection = True
-        AddColumn(ts, mycampo5)
-        mycampo6 = New CGridTextBoxStyle("FechaInic", 70, HorizontalAlignment.Center, True, "Fecha Inicio", String.Empty, "")
-        mycampo6.TextBox.HideSelection = True
-        AddColumn(ts, mycampo6)
-        mycampo7 = New CGridTextBoxStyle("FechaFin", 70, HorizontalAlignment.Center, True, "Fecha Final", String.Empty, "")
-        mycampo7.TextBox.HideSelection = True
-        AddColumn(ts, mycampo7)
-        mycampo8 = New CGridTextBoxStyle("Director", 120, HorizontalAlignment.Left, True, "Evaluador Lider", String.Empty, "")
-        mycampo8.TextBox.HideSelection = True
-        AddColumn(ts, mycampo8)
-        mycampo9 = New CGridTextBoxStyle("Elaboro", 120, HorizontalAlignment.Left, True, "Elaboracion de Reportes", String.Empty, "")
-        mycampo9.TextBox.HideSelection = True
+        tbEstado = New CGridTextBoxStyle("Estado", 70, HorizontalAlignment.Center, True, "Estado", String.Empty, "")
+        tbEstado.TextBox.HideSelection = True
+        AddColumn(ts, tbEstado)
+        tbEnviado = New CGridTextBoxStyle("Enviado", 70, HorizontalAlignment.Center, True, "Enviado ", String.Empty, "")
+        tbEnviado.TextBox.HideSelection = True
+        AddColumn(ts, tbEnviado)
+        tbCod_Estable = New CGridTextBoxStyle("Cod_Estable", 70, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
+        tbCod_Estable.TextBox.HideSelection = True
+        tbCod_Estable.TextBox.Visible = False
+        AddColumn(ts, tbCod_Estable)
 
 
-        AddColumn(ts, mycampo9)
+        tbDes_Est = New CGridTextBoxStyle("Des_Est", 80, HorizontalAlignment.Left, True, "Establecimiento", String.Empty, "")
+        tbDes_Est.TextBox.HideSelection = True
+        AddColumn(ts, tbDes_Est)
+        tbTipo_Est = New CGridTextBoxStyle("Tipo_Est", 50, HorizontalAlignment.Center, True, "Tipo", String.Empty, "")
+        tbTipo_Est.TextBox.HideSelection = True
+        AddColumn(ts, tbTipo_Est)
+        tbId_Fase = New CGridTextBoxStyle("Id_Fase", 50, HorizontalAlignment.Center, True, "Codigo", String.Empty, "")
+        tbId_Fase.TextBox.Visible = False
+        AddColumn(ts, tbId_Fase)
+        tbFase = New CGridTextBoxStyle("Fase", 100, HorizontalAlignment.Center, True, "Fase", String.Empty, "")
+        tbFase.TextBox.HideSelection = True
+        AddColumn(ts, tbFase)
+        tbAno = New CGridTextBoxStyle("Ano", 40, HorizontalAlignment.Center, True, "Año", String.Empty, "")
+        tbAno.TextBox.HideSelection = True
+        AddColumn(ts, tbAno)
+        tbPeriodo = New CGridTextBoxStyle("Periodo", 50, HorizontalAlignment.Center, True, "Periodo", String.Empty, "")
+        tbPeriodo.TextBox.HideSelection = True
+        AddColumn(ts, tbPeriodo)
+        tbFechaInic = New CGridTextBoxStyle("FechaInic", 70, HorizontalAlignment.Center, True, "Fecha Inicio", String.Empty, "")
+        tbFechaInic.TextBox.HideSelection = True
+        AddColumn(ts, tbFechaInic)
+        tbFechaFin = New CGridTextBoxStyle("FechaFin", 70, HorizontalAlignment.Center, True, "Fecha Final", String.Empty, "")
+        tbFechaFin.TextBox.HideSelection = True
+        AddColumn(ts, tbFechaFin)
+        tbDirector = New CGridTextBoxStyle("Director", 120, HorizontalAlignment.Left, True, "Evaluador Lider", String.Empty, "")
+        tbDirector.TextBox.HideSelection = True
+        AddColumn(ts, tbDirector)
+        tbElaboro = New CGridTextBoxStyle("Elaboro", 120, HorizontalAlignment.Left, True, "Elaboracion de Reportes", String.Empty, "")
+        tbElaboro.TextBox.HideSelection = True
+
+
+        AddColumn(ts, tbElaboro)
 
         ' Set it to the datagrid
         SetGridStyle(dgrepor, dtg, ts)
