@@ -52,8 +52,7 @@ Public Class SendCodEval
                     path &= "\"
                 End If
                 Dim Sfilename As String = path & "Acreditacion_Codigos" & Format(Now(), "yyyyMMdd_HHmm")
-                Dim files(0) As String
-                files.SetValue(Sfilename, 0)
+                Dim files() As String = {Sfilename}
                 frm = New frmload
                 frm.Show()
                 frm.lbltext.Text = "Generando Archivo de Codigos..." & vbCrLf & "Espere un momento..."
