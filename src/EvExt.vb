@@ -453,6 +453,7 @@ Public Class EvExt
                     ImprimirEvalPares()
                 Else
                     General.Cod_est = dgrepor(dgrepor.CurrentCell.RowNumber, 1)
+                    cod_Est1 = General.Cod_est
                     cad = General.Fse.ToLower
 
                     Select Case cad

@@ -131,17 +131,28 @@ Public Class ReporteTests
         End SyncLock
     End Sub
 
-    ' EPA with the same facility in both choices prints it alone, as AUT does; a word of its name
-    ' longer than a line takes a line of its own.
+    ' EPA with the same facility in both choices prints it alone, as AUT does, also after a pair
+    ' was printed; a word of its name longer than a line takes a line of its own.
     <Fact>
     Public Sub UnaEvaluacionDeParesDeUnSoloEstablecimientoSaleSola()
         SyncLock Bloqueo
-            NuevaBase(Catalogos() & Evaluacion("EPA", 2) & "UPDATE Rpta_Evaluacion_Criterio SET Des_Est = 'Hospital Otorrinolaringologicoespecializado';")
+            ' Facility 1002 has an EPA evaluation of the same period too, saved later: the pair lists it second.
+            NuevaBase(Catalogos() & Evaluacion("EPA", 3) & "UPDATE Rpta_Evaluacion_Criterio SET Des_Est = 'Centro de Salud Dos';")
+            For Each tabla As String In {"Criterio", "Categoria", "Macroproceso", "Estandar"}
+                Ejecutar("UPDATE Rpta_Evaluacion_" & tabla & " SET Cod_Estable = '1002';")
+            Next
+            Ejecutar(Evaluacion("EPA", 2) & "UPDATE Rpta_Evaluacion_Criterio SET Des_Est = 'Hospital Otorrinolaringologicoespecializado' WHERE Cod_Estable = '1001';")
             Dim p As frmPrincipal = Principal()
             Dim f As EvExt = Listar(p, "EPA")
-            Assert.Equal(f.cbestab1.SelectedValue, f.cbestab2.SelectedValue)
+            f.cbestab1.SelectedValue = "1001"
+            f.cbestab2.SelectedValue = "1002"
+            f.btnGenerar.PerformClick()
+            Assert.Contains("Centro de Salud", PaginasImpresas(f)(0))
 
+            f.cbestab2.SelectedValue = "1001"
+            f.btnGenerar.PerformClick()
             Dim paginas As String() = PaginasImpresas(f)
+            Assert.DoesNotContain("Centro de Salud", String.Join("", paginas))
             Assert.Matches("Establecimiento: *Hospital\s+Otorrinolaringologicoespecializado\s+Tipo de Establecimiento", paginas(0))
             Assert.Matches("Fase: *Evaluacion de Pares", paginas(0))
             Assert.Matches("Resultado Global: *6\.00 *Puntos *-> *30\.00 *%", paginas(0))
