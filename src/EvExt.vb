@@ -548,9 +548,9 @@ Public Class EvExt
             Call AlmResuls()
 
             Sql = " where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and "
-            Call AlmResultTab(Sql & "id_fase='" & General.Fse & "' and Cod_Estable='" & General.Cod_est & "'", dtc, dtm, dte)
+            Call AlmResultTab(Sql & "id_fase='" & General.Fse & "' and Cod_Estable='" & dtg.Rows(0).Item("Cod_Estable") & "'", dtc, dtm, dte)
             Sql = " where Ano =" & General.ano & " and periodo=" & General.perio & " and Tipo_Est='" & General.Tipo_Ests & "' and "
-            Call AlmResultTab(Sql & "id_fase='" & General.Fse & "' and Cod_Estable='" & cod_Est1 & "'", dtcc, dtmc, dtec)
+            Call AlmResultTab(Sql & "id_fase='" & General.Fse & "' and Cod_Estable='" & dtg.Rows(1).Item("Cod_Estable") & "'", dtcc, dtmc, dtec)
             Ext = False
         Else
 

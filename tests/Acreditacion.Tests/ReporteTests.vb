@@ -157,6 +157,14 @@ Public Class ReporteTests
             Assert.Matches("Fase: *Evaluacion de Pares", paginas(0))
             Assert.Matches("Resultado Global: *6\.00 *Puntos *-> *30\.00 *%", paginas(0))
             Assert.Matches("C2\.Atencion +4\.00 +40\.00%", paginas(0))
+
+            ' With the higher code saved first, each facility's figures stand under its own header.
+            Ejecutar("UPDATE Rpta_Evaluacion_Criterio SET datesave = '01/03/2026' WHERE Cod_Estable = '1002';")
+            f.cbestab2.SelectedValue = "1002"
+            f.btnGenerar.PerformClick()
+            paginas = PaginasImpresas(f)
+            Assert.Matches("Establecimiento:Hospital +Establecimiento:Centro de Salud[\s\S]*Resultado Global:6\.00->30\.00%", paginas(0))
+            Assert.Matches("C2\.Atencion +4\.00 +40\.00% +6\.00 +60\.00%", paginas(0))
             Assert.Equal("", TodosLosMensajes())
             p.Close()
         End SyncLock
